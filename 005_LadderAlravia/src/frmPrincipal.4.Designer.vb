@@ -1,0 +1,54 @@
+Partial Class frmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents dtgDebug As System.Windows.Forms.DataGridView
+    Friend WithEvents tsbEnviar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ProtocoloSerial1 As CLP.ProtocoloSerial
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbRun As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbStop As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProjetoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ApagarProgramaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RunToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaídaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConexãoHorizontalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConexãoVerticalParaCimaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConexãoVerticalParaBaixoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinhaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComentárioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoADDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoSUBToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoMULToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoDIVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoCTUToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoCTDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoTONToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoTOFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoMOVEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoRSDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoWSDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoRSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoEQToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoGTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoLTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoPIDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoIHMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BlocoREDEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BlocoCALLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ApagarLigaçãoAcimaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ApagarLigaçãoAbaixoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LerModeloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AdicionarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NovaRotinaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
