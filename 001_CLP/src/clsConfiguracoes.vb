@@ -619,15 +619,17 @@ Public Class clsConfiguracoes
             Return TipoCPU_
         End Get
         Set(ByVal Value As modEnum.enuTipoCPU)
-            ' TipoCPU_ is always updated, but CPU_Selecionada changes only for the six values
+            ' TipoCPU_ is always updated, but CPU_Selecionada changes only for the seven values
             ' tested below. Any other enum value keeps the previously selected object.
             TipoCPU_ = Value
 
-            ' CPU2Trinium and PC are never assigned to CPU_Selecionada in this chain.
+            ' PC is never assigned to CPU_Selecionada in this chain.
             If (Value = modEnum.enuTipoCPU.ConnFLEX) Then
                 CPU_Selecionada = CPUConnFlex
             ElseIf (Value = modEnum.enuTipoCPU.Trinium_CPU1A) Then
                 CPU_Selecionada = CPU1Trinium
+            ElseIf (Value = modEnum.enuTipoCPU.Trinium_CPU1B) Then
+                CPU_Selecionada = CPU2Trinium
             ElseIf (Value = modEnum.enuTipoCPU.Fentum_I) Then
                 CPU_Selecionada = CPUFentum
             ElseIf (Value = modEnum.enuTipoCPU.Fentum_II) Then

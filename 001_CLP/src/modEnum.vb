@@ -11,6 +11,13 @@ Public Module modEnum
         BAUD_19200 = 19200
         BAUD_38400 = 38400
         BAUD_57600 = 57600
+        BAUD_300_Pro_485_I_1 = 1
+        BAUD_300_Pro_485_I_3 = 3
+        BAUD_300_Pro_485_I_4 = 4
+        BAUD_300_Pro_485_I_5 = 5
+        BAUD_300_Pro_485_I_6 = 6
+        BAUD_300_Pro_485_I_7 = 7
+        BAUD_57600_Pro_485_I_8 = 8
     End Enum
     Public Enum enuMetodoIP
         Estático = 0
@@ -109,6 +116,7 @@ Public Module modEnum
     End Enum
     Public Enum enuTipoCPU
         ConnFLEX = 1
+        Trinium_CPU1B = 2
         Trinium_CPU1A = 3
         Fentum_I = 4
         Fentum_II = 5

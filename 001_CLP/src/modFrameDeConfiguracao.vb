@@ -6,8 +6,10 @@ Partial Public Module modFrameDeConfiguracao
 
         If (CPU.CPU = enuTipoCPU.Trinium_CPU1A) Then
             Retorno = FrameTrinium(CPU.CPU_Selecionada)
+        ElseIf (CPU.CPU = enuTipoCPU.Trinium_CPU1B) Then
+            Retorno = FrameTrinium2(CPU.CPU_Selecionada)
         ElseIf (CPU.CPU = enuTipoCPU.ConnFLEX) Then
-            ' Every listed model except Trinium_CPU1A shares the FrameConflex layout.
+            ' Every listed model except the Trinium CPUs shares the FrameConflex layout.
             Retorno = FrameConflex(CPU.CPU_Selecionada)
         ElseIf (CPU.CPU = enuTipoCPU.Acti) Then
             Retorno = FrameConflex(CPU.CPU_Selecionada)
