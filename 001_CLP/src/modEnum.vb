@@ -153,6 +153,7 @@ Public Module modEnum
         Texto = 17 ' 17
         Constante = 18 ' 18
         Rotina = 19 ' 19
+        Const_Str = 20 ' 20
     End Enum
     ''' <summary>
     ''' Same names as enuInstrucoes but different numbers (TON is 20 here and 144 there), so casting
@@ -191,6 +192,7 @@ Public Module modEnum
         BIT = 29
         MOVX = 30
         PULSO = 31
+        Conf_AD = 32
     End Enum
     ''' <summary>
     ''' Apart from NOP, codes run from 129 to 165 and all fit in one byte.
