@@ -146,7 +146,7 @@ Public Class Ladder
     Private Sub Panel1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Panel1.KeyPress
         If Not Monitoramento Then
             If Char.IsLetter(e.KeyChar) Or Char.IsNumber(e.KeyChar) Then
-                If (e.KeyChar = "c" Or e.KeyChar = "C") And Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Vazio Then
+                If (e.KeyChar = "c" Or e.KeyChar = "C") And Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.NOP Then
                     Em_Edicao = True
                     Dim localizacao As New Drawing.Point
                     cmbContatos.Width = Celula.Width - 4
@@ -168,7 +168,7 @@ Public Class Ladder
                     ' nothing.
                     cmbContatos.SelectedIndex = -1
                     cmbContatos.Focus()
-                ElseIf (e.KeyChar = "B" Or e.KeyChar = "b") And Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Vazio Then
+                ElseIf (e.KeyChar = "B" Or e.KeyChar = "b") And Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.NOP Then
                     Em_Edicao = True
                     Dim localizacao As New Drawing.Point
                     cmbContatos.Width = Celula.Width - 4
@@ -181,7 +181,7 @@ Public Class Ladder
                     cmbBlocos.DroppedDown = True
                     cmbBlocos.SelectedIndex = -1
                     cmbBlocos.Focus()
-                ElseIf Simbolos(Coluna, Linha).Classe <> enuClasse_do_simbolo.Vazio And Simbolos(Coluna, Linha).Classe <> enuClasse_do_simbolo.Comentario Then
+                ElseIf Simbolos(Coluna, Linha).Classe <> enuClasse_do_simbolo.NOP And Simbolos(Coluna, Linha).Classe <> enuClasse_do_simbolo.Comentario Then
                     Call Habilita_Propriedade(Me)
                     Em_Edicao = True
                     ' Selects the whole operand text so typing replaces it.
@@ -440,7 +440,7 @@ Public Class Ladder
                 Case 1
                     Call Novo_Simbolo(enuTipo_de_simbolo.NF, enuClasse_do_simbolo.Contato)
                 Case 2
-                    Call Novo_Simbolo(enuTipo_de_simbolo.OUT, enuClasse_do_simbolo.Bobina)
+                    Call Novo_Simbolo(enuTipo_de_simbolo.SAIDA, enuClasse_do_simbolo.Saida)
                 Case 3
                     Call Ligacao_Horizontal()
                 Case Else
@@ -465,7 +465,7 @@ Public Class Ladder
                     Case 1
                         Call Novo_Simbolo(enuTipo_de_simbolo.NF, enuClasse_do_simbolo.Contato)
                     Case 2
-                        Call Novo_Simbolo(enuTipo_de_simbolo.OUT, enuClasse_do_simbolo.Bobina)
+                        Call Novo_Simbolo(enuTipo_de_simbolo.SAIDA, enuClasse_do_simbolo.Saida)
                     Case 3
                         Call Ligacao_Horizontal()
                 End Select
@@ -489,7 +489,7 @@ Public Class Ladder
                 Case "ADD"
                     Novo_Simbolo(enuTipo_de_simbolo.ADD, enuClasse_do_simbolo.Bloco)
                 Case "SUB"
-                    Novo_Simbolo(enuTipo_de_simbolo.SUB, enuClasse_do_simbolo.Bloco)
+                    Novo_Simbolo(enuTipo_de_simbolo.SUBB, enuClasse_do_simbolo.Bloco)
                 Case "MUL"
                     Novo_Simbolo(enuTipo_de_simbolo.MUL, enuClasse_do_simbolo.Bloco)
                 Case "DIV"
@@ -523,7 +523,7 @@ Public Class Ladder
                 Case "REDE"
                     Novo_Simbolo(enuTipo_de_simbolo.REDE, enuClasse_do_simbolo.Bloco)
                 Case "CALL"
-                    Novo_Simbolo(enuTipo_de_simbolo.CALL, enuClasse_do_simbolo.Bloco)
+                    Novo_Simbolo(enuTipo_de_simbolo.CAL, enuClasse_do_simbolo.Bloco)
                 Case "PULSO"
                     Novo_Simbolo(enuTipo_de_simbolo.PULSO, enuClasse_do_simbolo.Bloco)
                 Case Else
@@ -546,7 +546,7 @@ Public Class Ladder
                         Novo_Simbolo(enuTipo_de_simbolo.ADD, enuClasse_do_simbolo.Bloco)
                         Exit Sub
                     Case "SUB"
-                        Novo_Simbolo(enuTipo_de_simbolo.SUB, enuClasse_do_simbolo.Bloco)
+                        Novo_Simbolo(enuTipo_de_simbolo.SUBB, enuClasse_do_simbolo.Bloco)
                         Exit Sub
                     Case "MUL"
                         Novo_Simbolo(enuTipo_de_simbolo.MUL, enuClasse_do_simbolo.Bloco)
@@ -597,7 +597,7 @@ Public Class Ladder
                         Novo_Simbolo(enuTipo_de_simbolo.REDE, enuClasse_do_simbolo.Bloco)
                         Exit Sub
                     Case "CALL"
-                        Novo_Simbolo(enuTipo_de_simbolo.CALL, enuClasse_do_simbolo.Bloco)
+                        Novo_Simbolo(enuTipo_de_simbolo.CAL, enuClasse_do_simbolo.Bloco)
                         Exit Sub
                     Case "PULSO"
                         Novo_Simbolo(enuTipo_de_simbolo.PULSO, enuClasse_do_simbolo.Bloco)
@@ -676,7 +676,7 @@ Public Class Ladder
         Panel1.Width = Colunas * Celula.Width + Margem_E + Margem_D
         Panel1.Height = Linhas * Celula.Height + Margem_S + Margem_I
         Me.VerticalScroll.Maximum = Linhas
-        Modo_Copia = enuModo_Copiar.Vazio
+        Modo_Copia = enuModo_Copiar.Símbolo
         Linha = 1
         Coluna = 0
         Monitoramento = False
@@ -815,7 +815,7 @@ Public Class Ladder
     ''' </summary>
     Public Sub Ligacao_Horizontal()
         If Not Monitoramento Then
-            If Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.Vazio Then
+            If Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.NOP Then
                 MsgBox("Só é possível inserir novos símbolos em espaços vazios.", MsgBoxStyle.Information, "Aviso")
             Else
                 If Coluna < Colunas - 1 Then
@@ -880,7 +880,7 @@ Public Class Ladder
     ''' </summary>
     Sub Novo_Simbolo(ByVal tipo As enuTipo_de_simbolo, ByVal classe As enuClasse_do_simbolo)
         If Not Monitoramento Then
-            If Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.Vazio Then
+            If Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.NOP Then
                 MsgBox("Só é possível inserir novos símbolos em espaços vazios.", MsgBoxStyle.Information, "Aviso")
             Else
                 Call GuardarAcao()
@@ -919,7 +919,7 @@ Public Class Ladder
             ' And binds tighter than Or, so pasting needs either (copy mode Vazio And an empty
             ' cell) Or a clean row. For example, in a row copy mode with an empty cell on a row
             ' that already holds symbols, the paste is refused with the "linha" message.
-            If Modo_Copia = enuModo_Copiar.Vazio And Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.Vazio Or Linha_Limpa(Linha, Me) Then
+            If Modo_Copia = enuModo_Copiar.Símbolo And Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.NOP Or Linha_Limpa(Linha, Me) Then
                 Call GuardarAcao()
                 Call Colar(Coluna, Linha, Modo_Copia, Me)
                 Call Redimensiona_Painel(Linhas * Celula.Height + Margem_S + Margem_I)
@@ -927,7 +927,7 @@ Public Class Ladder
                 Call Exibe_Simbolo(Coluna, Linha)
                 Call Desenha_Selecao(Coluna, Linha, Me)
             Else
-                If Modo_Copia = enuModo_Copiar.Vazio Then
+                If Modo_Copia = enuModo_Copiar.Símbolo Then
                     MsgBox("A célula selecionada deve estar limpa.", MsgBoxStyle.Information, "Aviso")
                 Else
                     MsgBox("A linha selecionada deve estar limpa.", MsgBoxStyle.Information, "Aviso")
@@ -964,13 +964,13 @@ Public Class Ladder
             Call Desenha_Uma_Ligacao(Coluna_ant, Linha_ant, Me)
 
             Select Case Simbolos(Coluna_, Linha_).Tipo
-                Case enuTipo_de_simbolo.Ligacao_V
+                Case enuTipo_de_simbolo.Linha_V_Down
 
                     ' A vertical-link cell is not selectable itself. The selection goes to column
                     ' 0 of that row.
                     Coluna = 0
                     Call Desenha_Selecao(Coluna, Linha, Me)
-                Case enuTipo_de_simbolo.Ligacao_H
+                Case enuTipo_de_simbolo.Linha_H
                     ' A horizontal-link cell points back to its owner cell. No1 encodes linha *
                     ' Colunas + coluna; for example, No1 = 23 with Colunas = 10 gives column 3,
                     ' row 2.
@@ -1229,7 +1229,7 @@ Public Class Ladder
                     End If
                 Case 189 '-
                     ' Key 189 ("-") draws a link only on an empty cell.
-                    If Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.Vazio Then Ligacao_Horizontal()
+                    If Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.NOP Then Ligacao_Horizontal()
                 Case 76
                     Call Ligacao_Vertical_Abaixo()
             End Select
@@ -1247,7 +1247,7 @@ Public Class Ladder
     End Sub
 
     Private Sub OUTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OUTToolStripMenuItem.Click
-        Call Novo_Simbolo(enuTipo_de_simbolo.OUT, enuClasse_do_simbolo.Bobina)
+        Call Novo_Simbolo(enuTipo_de_simbolo.SAIDA, enuClasse_do_simbolo.Saida)
     End Sub
     Private Sub LINHAToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LINHAToolStripMenuItem.Click
         Call Ligacao_Horizontal()
@@ -1258,7 +1258,7 @@ Public Class Ladder
     End Sub
 
     Private Sub SUBToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SUBToolStripMenuItem.Click
-        Call Novo_Simbolo(enuTipo_de_simbolo.SUB, enuClasse_do_simbolo.Bloco)
+        Call Novo_Simbolo(enuTipo_de_simbolo.SUBB, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub DIVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DIVToolStripMenuItem.Click
@@ -1300,7 +1300,7 @@ Public Class Ladder
     End Sub
 
     Private Sub CALLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CALLToolStripMenuItem.Click
-        Call Novo_Simbolo(enuTipo_de_simbolo.CALL, enuClasse_do_simbolo.Bloco)
+        Call Novo_Simbolo(enuTipo_de_simbolo.CAL, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub REDEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles REDEToolStripMenuItem.Click
@@ -1330,7 +1330,7 @@ Public Class Ladder
     End Sub
 
     Private Sub MOVXToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MOVXToolStripMenuItem.Click
-        Call Novo_Simbolo(enuTipo_de_simbolo.MOVEX, enuClasse_do_simbolo.Bloco)
+        Call Novo_Simbolo(enuTipo_de_simbolo.MOVX, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub PULSOToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PULSOToolStripMenuItem.Click

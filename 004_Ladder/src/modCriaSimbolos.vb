@@ -111,7 +111,7 @@ Module modCriaSimbolos
             ' and right are its input and output links on the rung. On the lower row the cells at
             ' Coluna - 1, Coluna and Coluna + 1 must all be free. This is the "3 colunas de
             ' largura" in the message.
-            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio Then
+            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP Then
                 VerificaAreaBloco = True
             Else
                 VerificaAreaBloco = False
@@ -119,7 +119,7 @@ Module modCriaSimbolos
         ElseIf Altura = 3 Then
             ' Same rule as height 2, extended to the third row: the top row tests one cell and
             ' each lower row tests three.
-            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.Vazio AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.Vazio Then
+            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 1).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna - 1, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.NOP AndAlso grid.Simbolos(grid.Coluna + 1, grid.Linha + 2).Classe = CLP.enuClasse_do_simbolo.NOP Then
                 VerificaAreaBloco = True
             Else
                 VerificaAreaBloco = False
@@ -137,7 +137,7 @@ Module modCriaSimbolos
                 CriaNA(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.NF
                 CriaNf(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.Bobina
+            Case CLP.enuTipo_de_simbolo.SAIDA
                 ' A coil in column 0 would have nothing to its left to drive it, so it is refused
                 ' here. The message is the only result.
                 If Grid.Coluna > 0 Then
@@ -166,31 +166,31 @@ Module modCriaSimbolos
                 CriaBlocoMOVE(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.MUL
                 CriaBlocoMUL(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.NET
+            Case CLP.enuTipo_de_simbolo.REDE
                 CriaBlocoNET(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.PID
                 CriaBlocoPID(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.LeSD
+            Case CLP.enuTipo_de_simbolo.RSD
                 CriaBlocoLeSD(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.RS
                 CriaBlocoRS(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.IHM
                 CriaBlocoIHM(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.SUB
+            Case CLP.enuTipo_de_simbolo.SUBB
                 CriaBlocoSUB(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.TOF
                 CriaBlocoTOFF(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.TON
                 CriaBlocoTON(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.GravaSD
+            Case CLP.enuTipo_de_simbolo.WSD
                 CriaBlocoGravaSD(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.CALL
+            Case CLP.enuTipo_de_simbolo.CAL
                 CriaBlocoCALL(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.EndBloco
+            Case CLP.enuTipo_de_simbolo.ENDD
                 CriaBlocoEND(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.BIT
                 CriaBlocoBIT(Grid.Coluna, Grid.Linha, Grid)
-            Case CLP.enuTipo_de_simbolo.MOVEX
+            Case CLP.enuTipo_de_simbolo.MOVX
                 CriaBlocoMoveX(Grid.Coluna, Grid.Linha, Grid)
             Case CLP.enuTipo_de_simbolo.PULSO
                 CriaBlocoPULSO(Grid.Coluna, Grid.Linha, Grid)
@@ -218,11 +218,11 @@ Module modCriaSimbolos
             Dim op As New CLP.clsOperando
             ' A contact has a single operand. It accepts the same data types for NA and NF.
             op.Nome = "Op1"
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             ' Every operand created in this module starts with Valor "?" and gets no other
             ' default.
             op.Valor = "?"
@@ -249,11 +249,11 @@ Module modCriaSimbolos
             ' Operandos
             Dim op As New CLP.clsOperando
             op.Nome = "Op1"
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             op.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(op)
@@ -267,8 +267,8 @@ Module modCriaSimbolos
         'Criar um Nó de Bobina e seu símbolo  ( )
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.Bobina
-            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bobina
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.SAIDA
+            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Saida
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
             .Simbolos(Coluna_, Linha_).No1 = (Linha_ * .Colunas) + Coluna_
@@ -277,9 +277,9 @@ Module modCriaSimbolos
             ' Operandos
             Dim op As New CLP.clsOperando
             op.Nome = "Op1"
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            op.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             op.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(op)
@@ -291,10 +291,10 @@ Module modCriaSimbolos
     Public Sub CriaNOP(ByVal Coluna_ As Short, ByVal Linha_ As Short, ByRef Grid As Ladder)
         ' A pass-through cell keeps its node pair, so the rung stays connected through it.
         With Grid
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.No_de_passagem
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.NOP
             ' Class Vazio is what VerificaAreaBloco treats as free, so NOP cells can be covered by
             ' a new block.
-            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Vazio
+            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.NOP
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             .Simbolos(Coluna_, Linha_).No1 = (Linha_ * .Colunas) + Coluna_
             .Simbolos(Coluna_, Linha_).No2 = (Linha_ * .Colunas) + Coluna_ + 1
@@ -310,8 +310,8 @@ Module modCriaSimbolos
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Class Horizontal is not Vazio, so a filler link placed by Cria_bloco blocks later
             ' block inserts on that cell.
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.Horizontal
-            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Horizontal
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.Linha_H
+            .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Linha
             .Simbolos(Coluna_, Linha_).No1 = (Linha_ * .Colunas) + Coluna_
             .Simbolos(Coluna_, Linha_).No2 = (Linha_ * .Colunas) + Coluna_ + 1
             .Simbolos(Coluna_, Linha_).Altura = 1
@@ -361,30 +361,30 @@ Module modCriaSimbolos
             ' Operandos
             Dim op1 As New CLP.clsOperando
             op1.Nome = "Op1"
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             ' 2 ^ 16 is computed as a Double: VMax = 65536 and VMin = -65536.
             op1.VMax = 2 ^ 16
             op1.VMin = -(2 ^ 16)
             op1.Valor = "?"
             Dim op2 As New CLP.clsOperando
             op2.Nome = "Op2"
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op2.VMax = 2 ^ 16
             op2.VMin = -(2 ^ 16)
             op2.Valor = "?"
@@ -392,13 +392,13 @@ Module modCriaSimbolos
             ' VMin.
             Dim op3 As New CLP.clsOperando
             op3.Nome = "Op3"
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             op3.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             Grid.Simbolos(Coluna_, Linha_).Operandos.Add(op1)
@@ -427,42 +427,42 @@ Module modCriaSimbolos
             ' Operandos
             Dim op1 As New CLP.clsOperando
             op1.Nome = "Op1"
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op1.VMax = 2 ^ 16
             op1.VMin = -(2 ^ 16)
             op1.Valor = "?"
             Dim op2 As New CLP.clsOperando
             op2.Nome = "Op2"
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op2.VMax = 2 ^ 16
             op2.VMin = -(2 ^ 16)
             op2.Valor = "?"
             Dim op3 As New CLP.clsOperando
             op3.Nome = "Op3"
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             op3.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(op1)
@@ -490,41 +490,41 @@ Module modCriaSimbolos
             ' Operandos
             Dim op1 As New CLP.clsOperando
             op1.Nome = "Op1"
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op1.VMax = 2 ^ 16
             op1.VMin = -(2 ^ 16)
             op1.Valor = "?"
             Dim op2 As New CLP.clsOperando
             op2.Nome = "Op2"
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op2.VMax = 2 ^ 16
             op2.VMin = -(2 ^ 16)
             op2.Valor = "?"
             Dim op3 As New CLP.clsOperando
             op3.Nome = "Op3"
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             op3.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(op1)
@@ -540,7 +540,7 @@ Module modCriaSimbolos
         'Criar um bloco SUB
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.SUB
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.SUBB
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -551,41 +551,41 @@ Module modCriaSimbolos
             ' Operandos
             Dim op1 As New CLP.clsOperando
             op1.Nome = "Op1"
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op1.VMax = 2 ^ 16
             op1.VMin = -(2 ^ 16)
             op1.Valor = "?"
             Dim op2 As New CLP.clsOperando
             op2.Nome = "Op2"
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            op2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             op2.VMax = 2 ^ 16
             op2.VMin = -(2 ^ 16)
             op2.Valor = "?"
             Dim op3 As New CLP.clsOperando
             op3.Nome = "Op3"
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            op3.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             op3.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(op1)
@@ -612,30 +612,30 @@ Module modCriaSimbolos
             ' Operandos
             Dim In_ As New CLP.clsOperando
             In_.Nome = "In"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro_de_temporizador, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_contador, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_timers, Nothing, Nothing, Nothing)
             In_.VMax = 2 ^ 16
             In_.VMin = -(2 ^ 16)
             In_.Valor = "?"
             Dim Out_ As New CLP.clsOperando
             Out_.Nome = "Out"
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             Out_.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(In_)
@@ -662,26 +662,26 @@ Module modCriaSimbolos
             ' Operandos
             Dim At_ As New CLP.clsOperando
             At_.Nome = "S"
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             At_.Valor = "?"
             Dim In_ As New CLP.clsOperando
             In_.Nome = "R"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             In_.Valor = "?"
             Dim Out_ As New CLP.clsOperando
             Out_.Nome = "Q"
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             ' Q excludes Q1 and bit_de_registro_de_status, like the coil operand.
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
             Out_.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(At_)
@@ -708,30 +708,30 @@ Module modCriaSimbolos
             ' Operandos
             Dim In1 As New CLP.clsOperando
             In1.Nome = "In1"
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
             In1.VMax = 2 ^ 16
             In1.VMin = -(2 ^ 16)
             In1.Valor = "?"
             Dim In2 As New CLP.clsOperando
             In2.Nome = "In2"
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             In2.VMax = 2 ^ 16
             In2.VMin = -(2 ^ 16)
             In2.Valor = "?"
@@ -759,30 +759,30 @@ Module modCriaSimbolos
             ' Operandos
             Dim In1 As New CLP.clsOperando
             In1.Nome = "In1"
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
             In1.VMax = 2 ^ 16
             In1.VMin = -(2 ^ 16)
             In1.Valor = "?"
             Dim In2 As New CLP.clsOperando
             In2.Nome = "In2"
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             In2.VMax = 2 ^ 16
             In2.VMin = -(2 ^ 16)
             In2.Valor = "?"
@@ -810,30 +810,30 @@ Module modCriaSimbolos
             ' Operandos
             Dim In1 As New CLP.clsOperando
             In1.Nome = "In1"
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
-            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
+            In1.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
             In1.VMax = 2 ^ 16
             In1.VMin = -(2 ^ 16)
             In1.Valor = "?"
             Dim In2 As New CLP.clsOperando
             In2.Nome = "In2"
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REAL, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.INTEIRO, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            In2.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             In2.VMax = 2 ^ 16
             In2.VMin = -(2 ^ 16)
             In2.Valor = "?"
@@ -861,41 +861,41 @@ Module modCriaSimbolos
             ' Operandos
             Dim At_ As New CLP.clsOperando
             At_.Nome = "CU"
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             At_.Valor = "?"
             Dim In_ As New CLP.clsOperando
             In_.Nome = "R"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             In_.Valor = "?"
             Dim Pv_ As New CLP.clsOperando
             Pv_.Nome = "PV"
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Pv_.VMax = 2 ^ 16
             Pv_.VMin = -(2 ^ 16)
             Pv_.Valor = "?"
             Dim Q_ As New CLP.clsOperando
             Q_.Nome = "Q"
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             Q_.Valor = "?"
             Dim Cv_ As New CLP.clsOperando
             Cv_.Nome = "CV"
             ' CV accepts only Ponteiro and has no range.
-            Cv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro, Nothing, Nothing, Nothing)
+            Cv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_contador, Nothing, Nothing, Nothing)
             Cv_.Valor = "?"
 
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
@@ -925,40 +925,40 @@ Module modCriaSimbolos
             ' Operandos
             Dim At_ As New CLP.clsOperando
             At_.Nome = "CU"
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            At_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             At_.Valor = "?"
             Dim In_ As New CLP.clsOperando
             In_.Nome = "LD"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             In_.Valor = "?"
             Dim Pv_ As New CLP.clsOperando
             Pv_.Nome = "PV"
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Pv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Pv_.VMax = 2 ^ 16
             Pv_.VMin = -(2 ^ 16)
             Pv_.Valor = "?"
             Dim Q_ As New CLP.clsOperando
             Q_.Nome = "Q"
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             Q_.Valor = "?"
             Dim Cv_ As New CLP.clsOperando
             Cv_.Nome = "CV"
-            Cv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro, Nothing, Nothing, Nothing)
+            Cv_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_contador, Nothing, Nothing, Nothing)
             Cv_.Valor = "?"
 
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
@@ -989,31 +989,31 @@ Module modCriaSimbolos
             ' Operandos
             Dim In_ As New CLP.clsOperando
             In_.Nome = "IN"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             In_.Valor = "?"
             Dim Pt_ As New CLP.clsOperando
             Pt_.Nome = "PT"
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Pt_.VMax = 2 ^ 16
             Pt_.VMin = -(2 ^ 16)
             Pt_.Valor = "?"
             Dim Q_ As New CLP.clsOperando
             Q_.Nome = "Q"
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             Q_.Valor = "?"
             Dim Et_ As New CLP.clsOperando
             Et_.Nome = "ET"
-            Et_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro_de_temporizador, Nothing, Nothing, Nothing)
+            Et_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_timers, Nothing, Nothing, Nothing)
             Et_.Valor = "?"
 
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
@@ -1042,31 +1042,31 @@ Module modCriaSimbolos
             'Operandos
             Dim In_ As New CLP.clsOperando
             In_.Nome = "IN"
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            In_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             In_.Valor = "?"
             Dim Pt_ As New CLP.clsOperando
             Pt_.Nome = "PT"
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Pt_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Pt_.VMax = 2 ^ 16
             Pt_.VMin = -(2 ^ 16)
             Pt_.Valor = "?"
             Dim Q_ As New CLP.clsOperando
             Q_.Nome = "Q"
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Q_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
             Q_.Valor = "?"
             Dim Et_ As New CLP.clsOperando
             Et_.Nome = "ET"
-            Et_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Ponteiro_de_temporizador, Nothing, Nothing, Nothing)
+            Et_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Acumulador_timers, Nothing, Nothing, Nothing)
             Et_.Valor = "?"
 
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
@@ -1084,7 +1084,7 @@ Module modCriaSimbolos
     Public Sub CriaBlocoNET(ByVal Coluna_ As Short, ByVal Linha_ As Short, ByRef Grid As Ladder)
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.NET
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.REDE
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1094,54 +1094,54 @@ Module modCriaSimbolos
             .Simbolos(Coluna_, Linha_).Altura = 3
             'Operandos
             Dim Com_ As New CLP.clsOperando
-            Com_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Com_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Com_.VMax = 32
             Com_.VMin = 1
             Com_.Nome = "COM"
             Com_.Valor = "?"
             Dim Fun_ As New CLP.clsOperando
             Fun_.Nome = "FUN"
-            Fun_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Fun_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Fun_.VMax = 16
             Fun_.VMin = 1
             Fun_.Valor = "?"
             Dim Vlo As New CLP.clsOperando
             Vlo.Nome = "VLO"
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Vlo.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Vlo.VMax = 2 ^ 16
             Vlo.VMin = -(2 ^ 16)
             Vlo.Valor = "?"
             Dim Tam_ As New CLP.clsOperando
             Tam_.Nome = "TAM"
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Tam_.VMax = 255
             Tam_.VMin = 1
             Tam_.Valor = "?"
             Dim Vre_ As New CLP.clsOperando
             Vre_.Nome = "VRE"
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Vre_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Vre_.VMax = 65535
             Vre_.VMin = 0
             Vre_.Valor = "?"
             Dim Eq_ As New CLP.clsOperando
             Eq_.Nome = "EQ"
-            Eq_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            Eq_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             Eq_.VMax = 255
             Eq_.VMin = 0
             Eq_.Valor = "?"
@@ -1176,27 +1176,27 @@ Module modCriaSimbolos
             'Operandos
             Dim rw_ As New CLP.clsOperando
             rw_.Nome = "R/W"
-            rw_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            rw_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             rw_.VMax = 1
             rw_.VMin = 0
             rw_.Valor = "?"
             Dim var_ As New CLP.clsOperando
             var_.Nome = "VAR"
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             var_.Valor = "?"
             Dim pos_ As New CLP.clsOperando
             pos_.Nome = "POS"
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
-            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
+            pos_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             pos_.VMax = 31
             pos_.VMin = 0
             pos_.Valor = "?"
@@ -1215,7 +1215,7 @@ Module modCriaSimbolos
         'Criar um bloco
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.MOVEX
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.MOVX
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1226,36 +1226,36 @@ Module modCriaSimbolos
             'Operandos
             Dim dir_ As New CLP.clsOperando
             dir_.Nome = "DIR"
-            dir_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            dir_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             dir_.VMax = 1
             dir_.VMin = 0
             dir_.Valor = "?"
             Dim Mat_ As New CLP.clsOperando
             Mat_.Nome = "MAT"
-            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
+            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Mat_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
             Mat_.Valor = "?"
             Dim ind_ As New CLP.clsOperando
             ind_.Nome = "IND"
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
-            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
+            ind_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             ind_.VMax = 65535
             ind_.VMin = 0
             ind_.Valor = "?"
             Dim var_ As New CLP.clsOperando
             var_.Nome = "VAR"
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_funcao_lógica, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bytes_do_sistema, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             var_.VMax = 65535
             var_.VMin = 0
             var_.Valor = "?"
@@ -1287,76 +1287,76 @@ Module modCriaSimbolos
             'Operandos
             Dim id_ As New CLP.clsOperando
             id_.Nome = "Id"
-            id_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            id_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             id_.VMax = 255
             id_.VMin = 0
             id_.Valor = "?"
             Dim var_ As New CLP.clsOperando
             var_.Nome = "Var"
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            var_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
             var_.Valor = "?"
             Dim sp_ As New CLP.clsOperando
             sp_.Nome = "SP"
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            sp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             ' SP and Out range from 0 to 65536.
             sp_.VMax = 2 ^ 16
             sp_.VMin = 0
             sp_.Valor = "?"
             Dim gp_ As New CLP.clsOperando
             gp_.Nome = "GP"
-            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            gp_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             ' 2 ^ 8 gives VMax = 256 for GP, GI, GD and Tam.
             gp_.VMax = 2 ^ 8
             gp_.VMin = 0
             gp_.Valor = "?"
             Dim gi_ As New CLP.clsOperando
             gi_.Nome = "GI"
-            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            gi_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             gi_.VMax = 2 ^ 8
             gi_.VMin = 0
             gi_.Valor = "?"
             Dim gd_ As New CLP.clsOperando
             gd_.Nome = "GD"
-            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            gd_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             gd_.VMax = 2 ^ 8
             gd_.VMin = 0
             gd_.Valor = "?"
             Dim Tam_ As New CLP.clsOperando
             Tam_.Nome = "Tam"
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Tam_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
             Tam_.VMax = 2 ^ 8
             Tam_.VMin = 0
             Tam_.Valor = "?"
             Dim Out_ As New CLP.clsOperando
             Out_.Nome = "Out"
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            Out_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             Out_.VMax = 2 ^ 16
             Out_.VMin = 0
             Out_.Valor = "?"
@@ -1381,7 +1381,7 @@ Module modCriaSimbolos
         'Criar um bloco
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.LeSD
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.RSD
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1392,21 +1392,21 @@ Module modCriaSimbolos
             'Operandos
             Dim end_ As New CLP.clsOperando
             end_.Nome = "END"
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             end_.Valor = "?"
             Dim des_ As New CLP.clsOperando
             des_.Nome = "DES"
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            des_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             des_.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(end_)
@@ -1421,7 +1421,7 @@ Module modCriaSimbolos
         'Criar um bloco
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.GravaSD
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.WSD
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1432,21 +1432,21 @@ Module modCriaSimbolos
             'Operandos
             Dim end_ As New CLP.clsOperando
             end_.Nome = "END"
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            end_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             end_.Valor = "?"
             Dim dado_ As New CLP.clsOperando
             dado_.Nome = "DADO"
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            dado_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
             dado_.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(end_)
@@ -1471,34 +1471,34 @@ Module modCriaSimbolos
             'Operandos
             Dim cont_ As New CLP.clsOperando
             cont_.Nome = "CONT"
-            cont_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            cont_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             cont_.VMax = 2 ^ 16
             cont_.VMin = 0
             cont_.Valor = "?"
             Dim lin_ As New CLP.clsOperando
             lin_.Nome = "LIN"
-            lin_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            lin_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             lin_.VMax = 16
             lin_.VMin = 0
             lin_.Valor = "?"
             Dim col_ As New CLP.clsOperando
             col_.Nome = "COL"
-            col_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            col_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             col_.VMax = 64
             col_.VMin = 0
             col_.Valor = "?"
             Dim valor_ As New CLP.clsOperando
             valor_.Nome = "VALOR"
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BCD, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.DWORD, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.WORD, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q1, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Q2, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.acumulador, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.REFERENCIA_INDIRETA_Motorola, Nothing, Nothing, Nothing)
-            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.indice_de_tabela_de_comandos, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_8_bits_retentivos, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_16_bits, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_retentivas_16_bits, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Digitais, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Digitais, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Entradas_Analogicas, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Saidas_Analogicas, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Texto, Nothing, Nothing, Nothing)
+            valor_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Constante, Nothing, Nothing, Nothing)
             valor_.VMax = 2 ^ 16
             valor_.VMin = 0
             valor_.Valor = "?"
@@ -1516,7 +1516,7 @@ Module modCriaSimbolos
         'Criar um bloco
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.CALL
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.CAL
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1529,8 +1529,8 @@ Module modCriaSimbolos
             rot_.Nome = "ROT"
             ' The only operand in this module with Tipo preset. It has a single allowed type, so
             ' nothing is left to choose.
-            rot_.Tipo = CLP.enuTipos_De_Dados.apontador_de_desvio
-            rot_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.apontador_de_desvio, Nothing, Nothing, Nothing)
+            rot_.Tipo = CLP.enuTipos_De_Dados.Rotina
+            rot_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Rotina, Nothing, Nothing, Nothing)
             rot_.Valor = "?"
 
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
@@ -1546,7 +1546,7 @@ Module modCriaSimbolos
         'Criar um bloco END
         With Grid
             ' Símbolo
-            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.EndBloco
+            .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.ENDD
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
             .Simbolos(Coluna_, Linha_).NaoConecta = False
             ' Declarações de nós
@@ -1573,9 +1573,9 @@ Module modCriaSimbolos
             ' Operandos
             Dim Pul_ As New CLP.clsOperando
             Pul_.Nome = "PUL"
-            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bit, Nothing, Nothing, Nothing)
-            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.BYTE_Motorola, Nothing, Nothing, Nothing)
-            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.bit_de_registro_de_status, Nothing, Nothing, Nothing)
+            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits, Nothing, Nothing, Nothing)
+            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Memorias_bits_retentivos, Nothing, Nothing, Nothing)
+            Pul_.Tipos_De_Dados.Add(CLP.enuTipos_De_Dados.Bits_do_sistema, Nothing, Nothing, Nothing)
             Pul_.Valor = "?"
             .Simbolos(Coluna_, Linha_).Operandos = New Collection
             .Simbolos(Coluna_, Linha_).Operandos.Add(Pul_)
@@ -1591,7 +1591,7 @@ Module modCriaSimbolos
     Public Sub CriaParteDeBloco(ByVal Coluna_ As Integer, ByVal Linha_ As Integer, ByVal No_ref As Short, ByRef Grid As Ladder)
         ' Class Bloco makes the cell count as occupied in VerificaAreaBloco. NaoConecta True and
         ' No2 = 0 keep it out of the rung.
-        Grid.Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.ParteDeBloco
+        Grid.Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.Parte_De_Bloco
         Grid.Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Bloco
         Grid.Simbolos(Coluna_, Linha_).NaoConecta = True
         ' No1 holds the head cell's No1, not this cell's own node. Altura and Operandos are left
@@ -1618,10 +1618,10 @@ Module modCriaSimbolos
                     Case 3
                         ApagaBloco_TresLinhas(Coluna_, Linha_, Grid)
                 End Select
-            Case CLP.enuClasse_do_simbolo.Contato, CLP.enuClasse_do_simbolo.Bobina
+            Case CLP.enuClasse_do_simbolo.Contato, CLP.enuClasse_do_simbolo.Saida
                 Select Case Grid.Simbolos(Coluna_, Linha_).Tipo
                         ' Se for um bloco NOP
-                    Case CLP.enuTipo_de_simbolo.No_de_passagem
+                    Case CLP.enuTipo_de_simbolo.NOP
                         ' The node pair comes from the cell position, with the same formula used
                         ' when the symbol was created.
                         Dim Apaga_No1 As Integer = (Linha_ * Grid.Colunas + Coluna_)
@@ -1637,7 +1637,7 @@ Module modCriaSimbolos
                         Desenha_Uma_Ligacao(Coluna_, Linha_, Grid)
                         Desenha_Selecao(Coluna_, Linha_, Grid)
                 End Select
-            Case CLP.enuClasse_do_simbolo.Horizontal
+            Case CLP.enuClasse_do_simbolo.Linha
                 ' The nodes are read before CriaNOP rewrites the cell, so the matching group can
                 ' still be found afterwards.
                 Dim Apaga_No1 As Short = Grid.Simbolos(Coluna_, Linha_).No1

@@ -141,26 +141,26 @@ Module modDesenho
             Case enuTipo_de_simbolo.GT : GT(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.LT : LT(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.MOVE : MOVE(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.Mui : MUL(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.Network : Bloco_Network(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.MUL : MUL(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.REDE : Bloco_Network(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.PID : PID(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.LeSD : Bloco_LeSD(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.RSD : Bloco_LeSD(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.RS : RS(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.IHM : IHM(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.SUBB : SUBB(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.TOF : TOF(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.TON : TON(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.GravaSD : Bloco_GravaSD(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.WSD : Bloco_GravaSD(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.Saida : SAIDA(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.Comentario : Comentario(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.Ligacao_H : Ligacao_H(Grid)
+            Case enuTipo_de_simbolo.Linha_H : Ligacao_H(Grid)
             Case enuTipo_de_simbolo.NA : NA(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.NF : NF(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.NOP : NOP(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.Call_ : Bloco_Call(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.END_ : Bloco_END(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.CAL : Bloco_Call(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.ENDD : Bloco_END(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.BIT : Bloco_BIT(Coluna_, Linha_, Grid)
-            Case enuTipo_de_simbolo.MOVEX : Bloco_MoveX(Coluna_, Linha_, Grid)
+            Case enuTipo_de_simbolo.MOVX : Bloco_MoveX(Coluna_, Linha_, Grid)
             Case enuTipo_de_simbolo.PULSO : Bloco_PULSO(Coluna_, Linha_, Grid)
 
             Case enuTipo_de_simbolo.Conf_AD
@@ -389,10 +389,10 @@ Module modDesenho
                 ' neighbour's No1 (No1 \ Colunas), not from Lin. The call moves Grid.Celula and
                 ' AreaDes to that neighbour, so nothing after it may assume they still describe
                 ' this cell.
-                If Grid.Simbolos(Col - 1, Lin).Tipo = enuTipo_de_simbolo.V_Simetria Then Desenha_simbolo(CShort(Col - 1), CShort(Grid.Simbolos(Col - 1, Lin).No1 \ Grid.Colunas), Grid)                             'Caso o simbolo do da coluna anterior seja ":" redesenhar o mesmo ja que de alguma forma ele
+                If Grid.Simbolos(Col - 1, Lin).Tipo = enuTipo_de_simbolo.Parte_De_Bloco Then Desenha_simbolo(CShort(Col - 1), CShort(Grid.Simbolos(Col - 1, Lin).No1 \ Grid.Colunas), Grid)                             'Caso o simbolo do da coluna anterior seja ":" redesenhar o mesmo ja que de alguma forma ele
             End If                                                       'enterno em conlito com o NOP
             If Col < Grid.Colunas Then
-                If Grid.Simbolos(Col + 1, Lin).Tipo = enuTipo_de_simbolo.V_Simetria Then Desenha_simbolo(CShort(Col + 1), CShort(Grid.Simbolos(Col + 1, Lin).No1 \ Grid.Colunas), Grid)                                'Caso o simbolo do da coluna posterior seja ":" redesenhar o mesmo ja que de alguma forma ele
+                If Grid.Simbolos(Col + 1, Lin).Tipo = enuTipo_de_simbolo.Parte_De_Bloco Then Desenha_simbolo(CShort(Col + 1), CShort(Grid.Simbolos(Col + 1, Lin).No1 \ Grid.Colunas), Grid)                                'Caso o simbolo do da coluna posterior seja ":" redesenhar o mesmo ja que de alguma forma ele
             End If                                                       'enterno em conlito com o NOP
         End If
 
@@ -461,7 +461,7 @@ Module modDesenho
         ' Monitoring shows "name=value" for every type except Fracionario, which shows only the
         ' name even while monitoring. Valor "X" with a monitored 42 shows "X=42".
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -487,7 +487,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -513,7 +513,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -575,7 +575,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -598,7 +598,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -622,7 +622,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -681,7 +681,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -704,7 +704,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -728,7 +728,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -787,7 +787,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -809,7 +809,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -832,7 +832,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -891,7 +891,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -915,7 +915,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -973,7 +973,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -996,7 +996,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1020,7 +1020,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1081,7 +1081,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1103,7 +1103,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1160,7 +1160,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1182,7 +1182,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1241,7 +1241,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1263,7 +1263,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1324,7 +1324,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1346,7 +1346,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1368,7 +1368,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1392,7 +1392,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1414,7 +1414,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(5), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1470,7 +1470,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1492,7 +1492,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1514,7 +1514,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1537,7 +1537,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1559,7 +1559,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(5), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1618,7 +1618,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1641,7 +1641,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1664,7 +1664,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1686,7 +1686,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1744,7 +1744,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1766,7 +1766,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1788,7 +1788,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1848,7 +1848,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1871,7 +1871,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1893,7 +1893,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1916,7 +1916,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -1978,7 +1978,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2001,7 +2001,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2023,7 +2023,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2046,7 +2046,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2068,7 +2068,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(5), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2090,7 +2090,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(6), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2145,7 +2145,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2167,7 +2167,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2190,7 +2190,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2249,7 +2249,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2272,7 +2272,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2295,7 +2295,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2317,7 +2317,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2378,7 +2378,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2400,7 +2400,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2422,7 +2422,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2445,7 +2445,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(4), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2467,7 +2467,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(5), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2489,7 +2489,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(6), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2512,7 +2512,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(7), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2536,7 +2536,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(8), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2594,7 +2594,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2618,7 +2618,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2678,7 +2678,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2700,7 +2700,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2759,7 +2759,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2781,7 +2781,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(2), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2803,7 +2803,7 @@ Module modDesenho
 
         Op = CType(Grid.Simbolos(Col, Lin).Operandos(3), clsOperando)
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -2944,7 +2944,7 @@ Module modDesenho
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
         If Grid.Monitoramento_ = True Then
-            If Op.Tipo <> enuTipos_De_Dados.Fracionario Then
+            If Op.Tipo <> enuTipos_De_Dados.Constante Then
                 conteudo_ = Op.Valor & "=" & Op.ValorMonitorado
             Else
                 conteudo_ = Op.Valor
@@ -3155,7 +3155,7 @@ Module modDesenho
         Dim Gp As Graphics = Grid.Panel1.CreateGraphics()
         Grid.Celula.Y = CInt(Linha_ * Grid.Celula.Height + Grid.Margem_S) 'posição y inicial da celula no paintbox
         Grid.Celula.X = (Coluna_ * Grid.Celula.Width) + Grid.Margem_E          'posição x inicial da celula no paintbox
-        If Grid.Simbolos(Coluna_, Linha_).Classe = enuClasse_do_simbolo.Comentarios Then
+        If Grid.Simbolos(Coluna_, Linha_).Classe = enuClasse_do_simbolo.Comentario Then
             ' A comment is stored in column 0, so the current column is forced to 0 and the frame
             ' starts at the left margin, whichever column was clicked.
             Grid.Coluna = 0
@@ -3375,7 +3375,7 @@ Module modDesenho
             For Coluna As Integer = 0 To Grid.Colunas - 1 'redesenhar colunas
                 ' NOP is called directly for both blank types. With Monitoramento_ true it skips
                 ' its neighbour handling, so this pass only erases.
-                If (Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.NOP) Or (Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.V_Simetria) Then 'Desenha NOP para apagar
+                If (Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.NOP) Or (Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.Parte_De_Bloco) Then 'Desenha NOP para apagar
                     NOP(CShort(Coluna), CShort(Linha), Grid)
                 End If
             Next Coluna
@@ -3384,7 +3384,7 @@ Module modDesenho
         ' lets a later blank cell paint over its spilled text.
         For Linha As Integer = PrimeiraLinha_ To UltimaLinha_ 'redesenhar linhas
             For Coluna As Integer = 0 To Grid.Colunas - 1 'redesenhar colunas
-                If (Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.NOP) And (Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.V_Simetria) Then
+                If (Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.NOP) And (Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.Parte_De_Bloco) Then
                     Desenha_simbolo(CShort(Coluna), CShort(Linha), Grid)
                 End If
             Next Coluna

@@ -70,7 +70,7 @@ Module modDiagrama
             For Coluna = CShort(ColunaInicial) To CShort(Grid.Colunas - 1)
                 ' Tall blocks extend the range to their last row. The For bound was fixed at
                 ' entry, so rows added to Baixo here are not scanned themselves.
-                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Alto Then
+                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Bloco Then
 
                     ' Atualiza a última linha, se necessário.
                     If Grid.Simbolos(Coluna, Linha).Altura + (Linha - 1) > Baixo Then
@@ -158,7 +158,7 @@ Module modDiagrama
             For Coluna = Grid.Colunas - 1 To ColunaInicial Step -1
                 ' Block parts and empty cells keep their numbers; a part's No1 is read elsewhere
                 ' as its block's top cell.
-                If Grid.Simbolos(Coluna, Linha).Classe <> enuClasse_do_simbolo.Parte_de_Bloco And Grid.Simbolos(Coluna, Linha).Tipo <> 0 Then
+                If Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.Parte_De_Bloco And Grid.Simbolos(Coluna, Linha).Tipo <> 0 Then
 
                     ' Determina os valores de No1 e No2 do símbolo.
                     No1 = Linha * Grid.Colunas + Coluna
@@ -563,7 +563,7 @@ Module modDiagrama
                 ' All parts in the range are cleared first and then recreated from the tall
                 ' blocks, so a moved block leaves no stale parts. New parts go to the rows below
                 ' the top, which may lie past LinhaFinal.
-                If Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.ParteBloco Then
+                If Grid.Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.Parte_De_Bloco Then
                     CriaNOP(Coluna, _
                         Linha, Grid)
                 End If
@@ -576,8 +576,8 @@ Module modDiagrama
             For Coluna = 0 To Grid.Colunas - 1
 
                 ' É um bloco de alta ou dupla altura?
-                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Alto And _
-                    Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.ParteBloco Then
+                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Bloco And _
+                    Grid.Simbolos(Coluna, Linha).Tipo <> enuTipo_de_simbolo.Parte_De_Bloco Then
 
                     ' Parte inferior de um bloco de altura 2.
                     If Grid.Simbolos(Coluna, Linha).Altura = 2 Then
@@ -898,7 +898,7 @@ Module modDiagrama
 
         For Coluna As Integer = 0 To Grid.Colunas - 1
             ' A row counts as clean only when every cell is SemTipo.
-            If Grid.Simbolos(Coluna, Linha_).Tipo <> enuTipo_de_simbolo.SemTipo Then Return False
+            If Grid.Simbolos(Coluna, Linha_).Tipo <> enuTipo_de_simbolo.NOP Then Return False
         Next
 
         Return True
@@ -922,7 +922,7 @@ Module modDiagrama
 
         ' Procura as partes na linha.
         For Coluna As Integer = 0 To Grid.Colunas - 1
-            If Grid.Simbolos(Coluna, Linha_).Tipo = enuTipo_de_simbolo.ParteBloco Then
+            If Grid.Simbolos(Coluna, Linha_).Tipo = enuTipo_de_simbolo.Parte_De_Bloco Then
                 Coluna_ = CShort(Grid.Simbolos(Coluna, Linha_).No1 Mod Grid.Colunas)
                 ' The row is decoded from the part's No1. With 10 columns, 42 gives row 4.
                 Return CShort(Grid.Simbolos(Coluna, Linha_).No1 \ Grid.Colunas)
@@ -953,7 +953,7 @@ Module modDiagrama
         For Coluna = 0 To Grid.Colunas - 1
 
             ' Compara se é uma parte de bloco.
-            If Grid.Simbolos(Coluna, Linha_).Tipo = enuTipo_de_simbolo.ParteBloco Then
+            If Grid.Simbolos(Coluna, Linha_).Tipo = enuTipo_de_simbolo.Parte_De_Bloco Then
 
                 ' Compara se é o primeiro símbolo
                 ' deste bloco.
@@ -963,7 +963,7 @@ Module modDiagrama
                 ' does not shorten the loop. The whole block column is blanked, top included.
                 For LinhaBloco = Linha To Linha + Grid.Simbolos(Coluna_, Linha).Altura - 1
                     Grid.Simbolos(Coluna_, LinhaBloco).Tipo = 0
-                    Grid.Simbolos(Coluna_, LinhaBloco).Classe = enuClasse_do_simbolo.Baixo_ou_Livre
+                    Grid.Simbolos(Coluna_, LinhaBloco).Classe = enuClasse_do_simbolo.NOP
                     Grid.Simbolos(Coluna_, LinhaBloco).NaoConecta = True
                     Grid.Simbolos(Coluna_, LinhaBloco).No1 = CShort(LinhaBloco * Grid.Colunas + Coluna_)
                     Grid.Simbolos(Coluna_, LinhaBloco).No2 = CShort(LinhaBloco * Grid.Colunas + Coluna_ + 1S)
@@ -983,14 +983,14 @@ Module modDiagrama
         Select Case Modo
 
             ' Copia todas as linhas após a linha selecionada.
-            Case enuModo_Copiar.Linha_E_Restantes
+            Case enuModo_Copiar.Ate_o_fim
                 CtrlC_Linhas(Linha_, Grid.Linhas - 1, Grid)
 
             Case enuModo_Copiar.Circuito
                 ' This mode ignores Linha_ and starts from the cursor row.
                 CtrlC_Circuito(Grid.Linha, Grid)
 
-            Case enuModo_Copiar.Simbolo_
+            Case enuModo_Copiar.Símbolo
                 CtrlC_Simbolo(Coluna_, Linha_, Grid)
 
             Case enuModo_Copiar.Uma_Linha
@@ -1026,7 +1026,7 @@ Module modDiagrama
 
         ' Reinicia com um símbolo em branco.
         Copiados(0, 0).Tipo = 0
-        Copiados(0, 0).Classe = enuClasse_do_simbolo.Baixo_ou_Livre
+        Copiados(0, 0).Classe = enuClasse_do_simbolo.NOP
         Copiados(0, 0).NaoConecta = False
         Copiados(0, 0).No1 = 0
         Copiados(0, 0).No2 = 0
@@ -1077,7 +1077,7 @@ Module modDiagrama
                 Copiados(Coluna, _
                     Linha - LinhaInicial).Tipo = 0
                 Copiados(Coluna, _
-                        Linha - LinhaInicial).Classe = enuClasse_do_simbolo.Normal
+                        Linha - LinhaInicial).Classe = enuClasse_do_simbolo.NOP
                 Copiados(Coluna, _
                         Linha - LinhaInicial).NaoConecta = False
                 Copiados(Coluna, _
@@ -1158,13 +1158,13 @@ Module modDiagrama
         ' Symbol mode pastes Copiados(0, 0); an empty copied symbol with Tipo 0 changes nothing. A
         ' tall block needs Altura rows from the cursor down: with 8 rows and Altura 3, Grid.Linha
         ' must be 5 or less.
-        If Modo = enuModo_Copiar.Simbolo_ Then
+        If Modo = enuModo_Copiar.Símbolo Then
 
             ' Copia para o diagrama apenas se o símbolo não for vazio.
             If Copiados(0, 0).Tipo <> 0 Then
 
                 ' Caso seja compatível com bloco.
-                If Copiados(0, 0).Classe = enuClasse_do_simbolo.Alto Then
+                If Copiados(0, 0).Classe = enuClasse_do_simbolo.Bloco Then
 
                     ' Garante de não ultrapassar os limites da tabela.
                     If Grid.Linha < Grid.Linhas - (Copiados(0, 0).Altura - 1) Then
@@ -1355,23 +1355,23 @@ Module modDiagrama
         ' sides, a width of three. Any height other than 2 or 3 falls through and returns False,
         ' the Boolean default.
         If Altura = 2 Then
-            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre Then
+            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP Then
                 Return True
             Else
                 Return False
             End If
 
         ElseIf Altura = 3 Then
-            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna, grid.Linha + 2S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 2S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre AndAlso _
-                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 2S).Classe = enuClasse_do_simbolo.Baixo_ou_Livre Then
+            If grid.Simbolos(grid.Coluna, grid.Linha).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna, grid.Linha + 2S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 1S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna - 1S, grid.Linha + 2S).Classe = enuClasse_do_simbolo.NOP AndAlso _
+                grid.Simbolos(grid.Coluna + 1S, grid.Linha + 2S).Classe = enuClasse_do_simbolo.NOP Then
                 Return True
             Else
                 Return False
@@ -1423,7 +1423,7 @@ Module modDiagrama
 
             ' Verifica elementos altos.
             For Coluna = 0 To Grid.Colunas - 1S
-                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Alto Then
+                If Grid.Simbolos(Coluna, Linha).Classe = enuClasse_do_simbolo.Bloco Then
 
                     ' Atualiza a última linha, se necessário.
                     If Grid.Simbolos(Coluna, Linha).Altura + (Linha - 1) > Baixo Then

@@ -21,84 +21,84 @@ Module modPropriedades
         Ponto.Y = Grid.Celula.Height * Grid.Linha + Grid.Margem_S
         ' Symbol types not listed here open no box and leave Em_Edicao unchanged.
         Select Case Grid.Simbolos(Grid.Coluna, Grid.Linha).tipo
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoADD
+            Case CLP.modEnum.enuTipo_de_simbolo.ADD
                 Habilita_BlocoADD(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCTU
+            Case CLP.modEnum.enuTipo_de_simbolo.CTU
                 Habilita_BlocoCTU(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCTD
+            Case CLP.modEnum.enuTipo_de_simbolo.CTD
                 Habilita_BlocoCTD(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoDIV
+            Case CLP.modEnum.enuTipo_de_simbolo.DIV
                 Habilita_BlocoDIV(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoEQ
+            Case CLP.modEnum.enuTipo_de_simbolo.EQ
                 Habilita_BlocoEQ(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoGT
+            Case CLP.modEnum.enuTipo_de_simbolo.GT
                 Habilita_BlocoGT(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoLT
+            Case CLP.modEnum.enuTipo_de_simbolo.LT
                 Habilita_BlocoLT(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMOVE
+            Case CLP.modEnum.enuTipo_de_simbolo.MOVE
                 Habilita_BlocoMOVE(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMUL
+            Case CLP.modEnum.enuTipo_de_simbolo.MUL
                 Habilita_BlocoMUL(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoNetwork
+            Case CLP.modEnum.enuTipo_de_simbolo.REDE
                 Habilita_BlocoNetwork(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoPID
+            Case CLP.modEnum.enuTipo_de_simbolo.PID
                 Habilita_BlocoPID(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoLESD
+            Case CLP.modEnum.enuTipo_de_simbolo.RSD
                 Habilita_BlocoLESD(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoRS
+            Case CLP.modEnum.enuTipo_de_simbolo.RS
                 Habilita_BlocoRS(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoIHM
+            Case CLP.modEnum.enuTipo_de_simbolo.IHM
                 Habilita_BlocoIHM(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoSUB
+            Case CLP.modEnum.enuTipo_de_simbolo.SUBB
                 Habilita_BlocoSUB(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoTOF
+            Case CLP.modEnum.enuTipo_de_simbolo.TOF
                 Habilita_BlocoTOF(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoTON
+            Case CLP.modEnum.enuTipo_de_simbolo.TON
                 Habilita_BlocoTON(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoGRAVASD
+            Case CLP.modEnum.enuTipo_de_simbolo.WSD
                 Habilita_BlocoGRAVASD(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.Bobina
+            Case CLP.modEnum.enuTipo_de_simbolo.SAIDA
                 Habilita_BOBINA(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.Comentário
+            Case CLP.modEnum.enuTipo_de_simbolo.Comentario
                 Habilita_Comentario(Grid)
                 Em_Edicao = True
-            Case CLP.modEnum.enuTipo_de_simbolo.LD_Positivo
+            Case CLP.modEnum.enuTipo_de_simbolo.NA
                 ' In this case the flag is set before the box opens; the other cases set it
                 ' afterwards.
                 Em_Edicao = True
                 Habilita_NA(Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.LD_Negativo
+            Case CLP.modEnum.enuTipo_de_simbolo.NF
                 Habilita_NF(Grid)
                 Em_Edicao = True
             Case CLP.modEnum.enuTipo_de_simbolo.NOP
                 ' NOP, CALL, BIT, MovX and PULSO open without setting Em_Edicao.
                 Habilita_NOP(Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCALL
+            Case CLP.modEnum.enuTipo_de_simbolo.CAL
                 Habilita_BlocoCALL(Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoBIT
+            Case CLP.modEnum.enuTipo_de_simbolo.BIT
                 Habilita_BlocoBIT(Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMovX
+            Case CLP.modEnum.enuTipo_de_simbolo.MOVX
                 Habilita_BlocoMovX(Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoPULSO
+            Case CLP.modEnum.enuTipo_de_simbolo.PULSO
                 Habilita_BlocoPULSO(Grid)
 
         End Select
@@ -1273,12 +1273,12 @@ Module modPropriedades
                                          ByRef Grid As Ladder) As Boolean
         Dim mOK As Boolean
         Select Case Grid.Simbolos(Coluna_, Linha_).tipo
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoADD
+            Case CLP.modEnum.enuTipo_de_simbolo.ADD
                 mOK = BlocoADD_editado(Coluna_, Linha_, Numero_da_caixa, Grid)
                 ' ADD clears the edit flag on box 3 or on cancel, whatever the handler returns.
                 ' The Bloco_Editado cases clear it only when the handler returns True.
                 If Numero_da_caixa = 3 Or Numero_da_caixa = 0 Then Em_Edicao = False
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCTU
+            Case CLP.modEnum.enuTipo_de_simbolo.CTU
                 ' The count passed to Bloco_Editado is the number of operand boxes the matching
                 ' Habilita_* shows: 5 for CTU and CTD; 3 for DIV, MUL and BIT; 2 for EQ, GT, LT,
                 ' MOVE, LESD and GRAVASD; 4 for MovX, IHM, TON and TOF; 6 for Network; 8 for PID;
@@ -1288,120 +1288,120 @@ Module modPropriedades
                     ' The flag is cleared only when the handler reports that the session is over.
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCTD
+            Case CLP.modEnum.enuTipo_de_simbolo.CTD
                 If Bloco_Editado(Coluna_, Linha_, 5, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoDIV
+            Case CLP.modEnum.enuTipo_de_simbolo.DIV
                 If Bloco_Editado(Coluna_, Linha_, 3, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoEQ
+            Case CLP.modEnum.enuTipo_de_simbolo.EQ
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoGT
+            Case CLP.modEnum.enuTipo_de_simbolo.GT
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoLT
+            Case CLP.modEnum.enuTipo_de_simbolo.LT
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMOVE
+            Case CLP.modEnum.enuTipo_de_simbolo.MOVE
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMUL
+            Case CLP.modEnum.enuTipo_de_simbolo.MUL
                 If Bloco_Editado(Coluna_, Linha_, 3, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoNetwork
+            Case CLP.modEnum.enuTipo_de_simbolo.REDE
                 If Bloco_Editado(Coluna_, Linha_, 6, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoBIT
+            Case CLP.modEnum.enuTipo_de_simbolo.BIT
                 If Bloco_Editado(Coluna_, Linha_, 3, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoMovX
+            Case CLP.modEnum.enuTipo_de_simbolo.MOVX
                 If Bloco_Editado(Coluna_, Linha_, 4, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoPID
+            Case CLP.modEnum.enuTipo_de_simbolo.PID
                 If Bloco_Editado(Coluna_, Linha_, 8, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoLESD
+            Case CLP.modEnum.enuTipo_de_simbolo.RSD
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoRS
+            Case CLP.modEnum.enuTipo_de_simbolo.RS
                 mOK = BlocoRS_editado(Coluna_, Linha_, Numero_da_caixa, Grid)
                 ' RS and SUB follow the same rule as ADD: the flag clears on box 3 or on cancel.
                 If Numero_da_caixa = 3 Or Numero_da_caixa = 0 Then
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoIHM
+            Case CLP.modEnum.enuTipo_de_simbolo.IHM
                 If Bloco_Editado(Coluna_, Linha_, 4, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoSUB
+            Case CLP.modEnum.enuTipo_de_simbolo.SUBB
                 mOK = BlocoSUB_editado(Coluna_, Linha_, Numero_da_caixa, Grid)
                 If Numero_da_caixa = 3 Or Numero_da_caixa = 0 Then
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoTOF
+            Case CLP.modEnum.enuTipo_de_simbolo.TOF
                 If Bloco_Editado(Coluna_, Linha_, 4, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoTON
+            Case CLP.modEnum.enuTipo_de_simbolo.TON
                 If Bloco_Editado(Coluna_, Linha_, 4, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoGRAVASD
+            Case CLP.modEnum.enuTipo_de_simbolo.WSD
                 If Bloco_Editado(Coluna_, Linha_, 2, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False
                 End If
-            Case CLP.modEnum.enuTipo_de_simbolo.Bobina
+            Case CLP.modEnum.enuTipo_de_simbolo.SAIDA
                 mOK = Bobina_editada(Coluna_, Linha_, Numero_da_caixa, Grid)
                 ' Single-box symbols clear the flag after any submit, valid or not.
                 Em_Edicao = False
-            Case CLP.modEnum.enuTipo_de_simbolo.Comentário
+            Case CLP.modEnum.enuTipo_de_simbolo.Comentario
                 ' Comment text is kept in column 0 of the row, whichever column was clicked.
                 mOK = Comentario_editado(Coluna_, Linha_, Grid)
                 Em_Edicao = False
-            Case CLP.modEnum.enuTipo_de_simbolo.LigacaoH
+            Case CLP.modEnum.enuTipo_de_simbolo.Linha_H
                 ' LigacaoH and NOP have no operands. Their handlers only hide boxes 1 to 5 and
                 ' leave the edit flag as it is.
                 mOK = LigacaoH_editada(Numero_da_caixa, Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.LD_Positivo
+            Case CLP.modEnum.enuTipo_de_simbolo.NA
                 mOK = NA_editada(Coluna_, Linha_, Numero_da_caixa, Grid)
                 Em_Edicao = False
-            Case CLP.modEnum.enuTipo_de_simbolo.LD_Negativo
+            Case CLP.modEnum.enuTipo_de_simbolo.NF
                 mOK = NF_editada(Coluna_, Linha_, Numero_da_caixa, Grid)
                 Em_Edicao = False
             Case CLP.modEnum.enuTipo_de_simbolo.NOP
                 mOK = NOP_editado(Numero_da_caixa, Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoCALL
+            Case CLP.modEnum.enuTipo_de_simbolo.CAL
                 mOK = BlocoCALL_editado(Coluna_, Linha_, Numero_da_caixa, Grid)
-            Case CLP.modEnum.enuTipo_de_simbolo.BlocoPULSO
+            Case CLP.modEnum.enuTipo_de_simbolo.PULSO
                 If Bloco_Editado(Coluna_, Linha_, 1, Numero_da_caixa, Grid) Then
                     mOK = True
                     Em_Edicao = False

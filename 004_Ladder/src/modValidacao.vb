@@ -14,7 +14,7 @@ Public Module modValidacao
 
         ' Routine-return operands are only matched by name against Rotinas. Type and limit checks
         ' do not apply to them.
-        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Retorno_de_Rotina Then
+        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Rotina Then
             ValidaOperando = ValidaRotina(Op)
             Exit Function
         End If
@@ -24,7 +24,7 @@ Public Module modValidacao
         ElseIf IsNumeric(Op.Valor) Then
             Rot = True
             For Each Tipo In Op.Tipos_De_Dados
-                If Tipo = CLP.modEnum.enuTipos_De_Dados.Const_Int Then
+                If Tipo = CLP.modEnum.enuTipos_De_Dados.Constante Then
                     TipoFound = True
                 End If
             Next
@@ -62,7 +62,7 @@ Public Module modValidacao
         ' variable.
         If Rot And TipoFound And Not ValorInvalido Then
             'Se for uma Const_Int e se estiver entre os limites do operando
-            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Const_Int
+            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante
         End If
 
         ' The list of allowed values is added to every failure message, including the
@@ -74,7 +74,7 @@ Public Module modValidacao
                   & ControlChars.NewLine & ControlChars.NewLine
 
             For Each Tipo In Op.Tipos_De_Dados
-                If Tipo = CLP.modEnum.enuTipos_De_Dados.Const_Int Then
+                If Tipo = CLP.modEnum.enuTipos_De_Dados.Constante Then
                     ret = ret & Tipo.ToString & " (" & Op.VMin & " a " & Op.VMax & ")" & ControlChars.NewLine
                 Else
                     ret = ret & Tipo.ToString & ControlChars.NewLine
@@ -166,7 +166,7 @@ Public Module modValidacao
         ' Errors come out column by column.
         For ColCount = 0 To Grid.Colunas
             For RowCount = 0 To Grid.Linhas
-                If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Retorno_de_Rotina Then
+                If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.CAL Then
                     ' For routine symbols only this one operand is checked, and only its name.
                     Op = Grid.Simbolos(ColCount, RowCount).Operandos(1)
                     Erro = New CLP.clsErro
@@ -178,7 +178,7 @@ Public Module modValidacao
                     Erro.Simbolo = Grid.Simbolos(ColCount, RowCount).Tipo.ToString()
                     ' Only a non-empty result is reported.
                     If Not Erro.Erro = "" Then _Erro_.Add(Erro)
-                ElseIf Not (Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Simbolo_em_Branco) Then
+                ElseIf Not (Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.NOP) Then
                     For Each Op In Grid.Simbolos(ColCount, RowCount).Operandos
                         IsConst = False
                         String_Found = False
@@ -192,7 +192,7 @@ Public Module modValidacao
                         ElseIf IsNumeric(Op.Valor) Then
                             String_Found = True
                             For Each Var In Op.Tipos_De_Dados
-                                If Var = CLP.modEnum.enuTipos_De_Dados.Const_Int Then
+                                If Var = CLP.modEnum.enuTipos_De_Dados.Constante Then
                                     TipoFound = True
                                 End If
                             Next
@@ -251,7 +251,7 @@ Public Module modValidacao
                                   & ControlChars.NewLine & ControlChars.NewLine
 
                             For Each Var In Op.Tipos_De_Dados
-                                If Var = CLP.modEnum.enuTipos_De_Dados.Const_Int Then
+                                If Var = CLP.modEnum.enuTipos_De_Dados.Constante Then
                                     ret = ret & Var.ToString & " (" & Op.VMin & " a " & Op.VMax & ")" & ControlChars.NewLine
                                 Else
                                     ret = ret & " " & Var.ToString & "," & ControlChars.NewLine
@@ -323,7 +323,7 @@ Public Module modValidacao
 
         For ColCount = 0 To Grid.Colunas
             For RowCount = 0 To Grid.Linhas
-                If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Simbolo_em_Branco Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Linha_vertical Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Nó Then
+                If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.NOP Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Linha_V_Down Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.NOP Then
                     'Célula com nenhum simbolo não testa
                 Else
                     ' Any No1 whose column digit is 0 is skipped, and that includes the value 0
@@ -349,12 +349,12 @@ Public Module modValidacao
                     ' Routine returns, rising counters, coils and comparators skip the Nó 2 test.
                     ' The coil and comparator branches are empty on purpose, so they only stop the
                     ' test below.
-                    If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Retorno_de_Rotina _
-                        Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Contador_Crescente Then
+                    If Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.CAL _
+                        Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.CTU Then
                         'Rotina não testa Nó 2
-                    ElseIf Grid.Simbolos(ColCount, RowCount).Classe = CLP.modEnum.enuClasse_do_simbolo.Bobina Then
+                    ElseIf Grid.Simbolos(ColCount, RowCount).Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
 
-                    ElseIf Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Comparador Then
+                    ElseIf Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.EQ Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.GT Or Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.LT Then
 
                     ElseIf Not modValidacao.BuscaNo(Grid, Grid.Simbolos(ColCount, RowCount).No2, ColCount, RowCount) Then
                         If Not modValidacao.BuscaLigVert(Grid, Grid.Simbolos(ColCount, RowCount).No2, Grid.Simbolos(ColCount, RowCount).No1) Then
@@ -446,9 +446,9 @@ Public Module modValidacao
             For RowCount = 0 To Grid.Linhas
                 ' Blank cells, vertical-line cells and node cells are never counted as owners of a
                 ' node.
-                If (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Simbolo_em_Branco) _
-                    And (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Linha_vertical) _
-                    And (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Nó) _
+                If (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.NOP) _
+                    And (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.Linha_V_Down) _
+                    And (Not Grid.Simbolos(ColCount, RowCount).Tipo = CLP.modEnum.enuTipo_de_simbolo.NOP) _
                     And ((Grid.Simbolos(ColCount, RowCount).No1 = No Or Grid.Simbolos(ColCount, RowCount).No2 = No) _
                     And (Not ColCount = Col Or Not RowCount = Lin)) Then
 
