@@ -200,6 +200,29 @@ Public Class Ladder
         End If
     End Sub
 
+    ''' <summary>
+    ''' The key state modKeyState.GetKeyState answers from for the scanner: a key is down from its
+    ''' KeyDown to its KeyUp, and every key is up once the panel loses the focus (its KeyUp then
+    ''' goes elsewhere). Arrow keys are input keys here, so they reach KeyDown.
+    ''' </summary>
+    Private Sub Panel1_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Panel1.PreviewKeyDown
+        If e.KeyCode >= Keys.Left And e.KeyCode <= Keys.Down Then e.IsInputKey = True
+    End Sub
+
+    Private Sub Panel1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Panel1.KeyDown
+        TeclasPressionadas(e.KeyValue And 255) = True
+        TeclasNaoLidas(e.KeyValue And 255) = True
+    End Sub
+
+    Private Sub Panel1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Panel1.KeyUp
+        TeclasPressionadas(e.KeyValue And 255) = False
+    End Sub
+
+    Private Sub Panel1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.LostFocus
+        Array.Clear(TeclasPressionadas, 0, TeclasPressionadas.Length)
+        Array.Clear(TeclasNaoLidas, 0, TeclasNaoLidas.Length)
+    End Sub
+
     Private Sub Panel1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.GotFocus
         ' Focusing a child can make the scrollable container scroll. This puts the view back at
         ' PrimeiraColuna and PrimeiraLinha.
