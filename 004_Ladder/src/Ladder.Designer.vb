@@ -452,8 +452,8 @@ Partial Class Ladder
         Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CausesValidation = False
         Me.ContextMenuStrip = Me.mnuGeral
-        Me.Controls.Add(Me.TextBox8)
-        Me.Controls.Add(Me.TextBox7)
+        Me.Panel1.Controls.Add(Me.TextBox8)
+        Me.Panel1.Controls.Add(Me.TextBox7)
         Me.Controls.Add(Me.Panel1)
         Me.DoubleBuffered = True
         Me.Name = "Ladder"

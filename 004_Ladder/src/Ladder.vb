@@ -479,9 +479,13 @@ Public Class Ladder
     Private Sub cmbContatos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbContatos.KeyDown
         If e.KeyCode = Keys.Enter Then
 
-            If cmbContatos.SelectedIndex >= 0 And cmbContatos.SelectedIndex <> -1 Then
+            ' Where DropDownClosed comes first (Mono), it has already inserted and hidden the list.
+            If cmbContatos.SelectedIndex >= 0 And cmbContatos.Visible Then
 
                 cmbContatos.Visible = False
+                ' Restarts the scanner stopped when the list opened, before the insert so that
+                ' the new symbol's operand box keeps the focus.
+                Call Selecionar()
                 Select Case cmbContatos.SelectedIndex
                     Case 0
                         Call Novo_Simbolo(enuTipo_de_simbolo.NA, enuClasse_do_simbolo.Contato)
@@ -560,10 +564,11 @@ Public Class Ladder
 
     Private Sub cmbBlocos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbBlocos.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If cmbBlocos.SelectedIndex >= 0 And cmbBlocos.SelectedIndex <> -1 Then
+            If cmbBlocos.SelectedIndex >= 0 And cmbBlocos.Visible Then
                 cmbBlocos.Visible = False
                 ' The list is hidden before inserting, so the later DropDownClosed event does
-                ' nothing. Selecionar is not called on this path.
+                ' nothing. The scanner is restarted here instead, as for cmbContatos.
+                Call Selecionar()
                 Select Case cmbBlocos.Items.Item(cmbBlocos.SelectedIndex)
                     Case "ADD"
                         Novo_Simbolo(enuTipo_de_simbolo.ADD, enuClasse_do_simbolo.Bloco)
@@ -939,7 +944,7 @@ Public Class Ladder
 
     Public Sub Ctrl_V()
         If Not Monitoramento Then
-            ' And binds tighter than Or, so pasting needs either (copy mode Vazio And an empty
+            ' And binds tighter than Or, so pasting needs either (copy mode Símbolo And an empty
             ' cell) Or a clean row. For example, in a row copy mode with an empty cell on a row
             ' that already holds symbols, the paste is refused with the "linha" message.
             If Modo_Copia = enuModo_Copiar.Símbolo And Simbolos(Coluna, Linha).Tipo = enuTipo_de_simbolo.NOP Or Linha_Limpa(Linha, Me) Then
@@ -993,8 +998,8 @@ Public Class Ladder
                     ' 0 of that row.
                     Coluna = 0
                     Call Desenha_Selecao(Coluna, Linha, Me)
-                Case enuTipo_de_simbolo.Linha_H
-                    ' A horizontal-link cell points back to its owner cell. No1 encodes linha *
+                Case enuTipo_de_simbolo.Parte_De_Bloco
+                    ' A block's lower part points back to its owner cell. No1 encodes linha *
                     ' Colunas + coluna; for example, No1 = 23 with Colunas = 10 gives column 3,
                     ' row 2.
                     Coluna = Simbolos(Coluna_, Linha_).No1 Mod Colunas
@@ -1118,7 +1123,8 @@ Public Class Ladder
     ''' Runs on the worker thread started by Selecionar. It polls key states and posts one code in
     ''' TeclaPressiona, which Timer1_Tick consumes on the UI thread. While Em_Edicao is set, only
     ''' Esc (27) is posted, so typing into the edit boxes is not taken as grid navigation. C, V and
-    ''' L count only with Ctrl held and Shift up, giving 1084, 1103 and 1093.
+    ''' L count only with Ctrl held and Shift up, giving 1084, 1103 and 1093; Z with Ctrl gives
+    ''' 1107 (undo), or 66643 (redo) with Shift too, as the Editar menu shows.
     ''' </summary>
     Private Sub VarreTeclado()
 
@@ -1145,6 +1151,8 @@ Public Class Ladder
                         If tcl.CtrlKeyDown And tcl.ShiftKeyDown = False Then TeclaPressiona = 1103
                     ElseIf (GetKeyState(76) And 4096) <> 0 Then
                         If tcl.CtrlKeyDown And tcl.ShiftKeyDown = False Then TeclaPressiona = 1093
+                    ElseIf (GetKeyState(90) And 4096) <> 0 Then
+                        If tcl.CtrlKeyDown Then TeclaPressiona = If(tcl.ShiftKeyDown, 66643, 1107)
                     ElseIf (GetKeyState(46) And 4096) <> 0 Then
                         TeclaPressiona = 46
                     ElseIf (GetKeyState(8) And 4096) <> 0 Then
@@ -1190,8 +1198,8 @@ Public Class Ladder
                 Case 40 'seta pra baixo
                     If Linha < Linhas - 1 Then
                         ' Moves down by the current cell's Altura, so a block taller than one row
-                        ' is stepped over as a whole.
-                        Call Seleciona_Simbolo(Coluna, Simbolos(Coluna, Linha).Altura + Linha)
+                        ' is stepped over as a whole, but never past the last row.
+                        Call Seleciona_Simbolo(Coluna, Math.Min(Simbolos(Coluna, Linha).Altura + Linha, Linhas - 1))
                     End If
                 Case 37 'seta pra esquerda
                     If Coluna > 0 Then
@@ -1243,7 +1251,7 @@ Public Class Ladder
                     Call Nova_Linha()
                 Case 1107 'Crtl+z
                     Call DesfazerAcao()
-                Case 66643 'ctrl+y
+                Case 66643 'shift+ctrl+z
                     Call RefazerAcao()
                 Case 27 'esc
                     If Em_Edicao Then
@@ -1403,9 +1411,11 @@ Public Class Ladder
     End Sub
     ''' <summary>
     ''' Each call steps one slot further back: 0→1→2→3. The first undo also saves the live grid into
-    ''' slot 0 so redo can return to it. At Desfazer = 3 no case matches and nothing is restored.
+    ''' slot 0 so redo can return to it. At Desfazer = 3, or when the next slot was never filled by
+    ''' GuardarAcao (it is still the 1 x 1 array it starts as), nothing is restored.
     ''' </summary>
     Public Sub DesfazerAcao()
+        If Desfazer = 3 OrElse {Simbolos1, Simbolos2, Simbolos3}(Desfazer).Length = 1 Then Exit Sub
         Select Case Desfazer
 
             Case 0
@@ -1424,9 +1434,9 @@ Public Class Ladder
                 Desfazer = 3
         End Select
         ' The restored snapshot may have a different row count after row inserts or deletes.
-        ' Linhas and the panel height follow the array's length.
-        If Linhas <> Simbolos.GetLength(1) Then
-            Linhas = Simbolos.GetLength(1)
+        ' Linhas (the array's upper bound, as everywhere else) and the panel height follow it.
+        If Linhas <> Simbolos.GetLength(1) - 1 Then
+            Linhas = Simbolos.GetLength(1) - 1
             Call Redimensiona_Painel(Linhas * Celula.Height + Margem_S + Margem_I)
         End If
 
@@ -1464,8 +1474,8 @@ Public Class Ladder
                 Call CopiaSimbolos(Simbolos3, Simbolos)
                 Desfazer = 3
         End Select
-        If Linhas <> Simbolos.GetLength(1) Then
-            Linhas = Simbolos.GetLength(1)
+        If Linhas <> Simbolos.GetLength(1) - 1 Then
+            Linhas = Simbolos.GetLength(1) - 1
             Call Redimensiona_Painel(Linhas * Celula.Height + Margem_S + Margem_I)
         End If
 

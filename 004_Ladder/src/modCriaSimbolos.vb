@@ -99,7 +99,7 @@ Module modCriaSimbolos
         End If
     End Function
     ''' <summary>
-    ''' Returns True only when every cell the block uses is Vazio. Only Altura 2 and 3 are tested.
+    ''' Returns True only when every cell the block uses has class NOP. Only Altura 2 and 3 are tested.
     ''' Any other height falls through with the default False, so such a block is always refused.
     ''' </summary>
     Private Function VerificaAreaBloco(ByVal Altura As Short, ByRef grid As Ladder) As Boolean
@@ -292,7 +292,7 @@ Module modCriaSimbolos
         ' A pass-through cell keeps its node pair, so the rung stays connected through it.
         With Grid
             .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.NOP
-            ' Class Vazio is what VerificaAreaBloco treats as free, so NOP cells can be covered by
+            ' Class NOP is what VerificaAreaBloco treats as free, so NOP cells can be covered by
             ' a new block.
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.NOP
             .Simbolos(Coluna_, Linha_).NaoConecta = False
@@ -308,7 +308,7 @@ Module modCriaSimbolos
         With Grid
             ' Símbolo
             .Simbolos(Coluna_, Linha_).NaoConecta = False
-            ' Class Horizontal is not Vazio, so a filler link placed by Cria_bloco blocks later
+            ' Class Linha is not NOP, so a filler link placed by Cria_bloco blocks later
             ' block inserts on that cell.
             .Simbolos(Coluna_, Linha_).Tipo = CLP.enuTipo_de_simbolo.Linha_H
             .Simbolos(Coluna_, Linha_).Classe = CLP.enuClasse_do_simbolo.Linha
@@ -1603,7 +1603,7 @@ Module modCriaSimbolos
 #End Region
 
     ''' <summary>
-    ''' Deletion depends on Classe. Any other Classe, including Vazio, is left alone.
+    ''' Deletion depends on Classe. Any other Classe, including NOP, is left alone.
     ''' </summary>
     Public Sub Excluir_Simbolo(ByVal Coluna_ As Integer, ByVal Linha_ As Integer, ByRef Grid As Ladder)
         Select Case Grid.Simbolos(Coluna_, Linha_).Classe

@@ -458,7 +458,7 @@ Module modDesenho
 
         Dim Op As clsOperando = CType(Grid.Simbolos(Col, Lin).Operandos(1), clsOperando)
 
-        ' Monitoring shows "name=value" for every type except Fracionario, which shows only the
+        ' Monitoring shows "name=value" for every type except Constante, which shows only the
         ' name even while monitoring. Valor "X" with a monitored 42 shows "X=42".
         If Grid.Monitoramento_ = True Then
             If Op.Tipo <> enuTipos_De_Dados.Constante Then
@@ -3357,12 +3357,12 @@ Module modDesenho
     End Sub
 
     ''' <summary>
-    ''' Monitoring redraw works in two passes. Every blank cell (NOP or V_Simetria) on screen is
+    ''' Monitoring redraw works in two passes. Every blank cell (NOP or Parte_De_Bloco) on screen is
     ''' painted white first, and only then are the remaining symbols drawn. Block drawers write
     ''' operand values outside their own cell: input values to the left of the box, output values to
     ''' the right. A tall block also fills the rows below its own. If a blank cell were painted
     ''' after such a block, its white fill would wipe that text or the lower part of the box.
-    ''' V_Simetria cells are only blanked here and are never drawn while monitoring.
+    ''' Parte_De_Bloco cells are only blanked here and are never drawn while monitoring.
     ''' </summary>
     Private Sub Redesenha_Simbolos_Da_Tela_Monitoramento(ByVal PrimeiraLinha As Integer, ByRef Grid As Ladder)
 

@@ -897,7 +897,7 @@ Module modDiagrama
         ByRef Grid As Ladder) As Boolean
 
         For Coluna As Integer = 0 To Grid.Colunas - 1
-            ' A row counts as clean only when every cell is SemTipo.
+            ' A row counts as clean only when every cell is NOP.
             If Grid.Simbolos(Coluna, Linha_).Tipo <> enuTipo_de_simbolo.NOP Then Return False
         Next
 

@@ -1489,7 +1489,7 @@ Module modPropriedades
             Else
                 mOPERANDO.Valor = "?"
                 MsgBox(mTeste, MsgBoxStyle.Information, "Erro")
-                Return True
+                Return False
             End If
         End If
     End Function

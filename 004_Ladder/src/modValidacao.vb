@@ -58,7 +58,7 @@ Public Module modValidacao
 
         End If
 
-        ' A constant that is in range is stamped as Const_Int so later code can tell it from a
+        ' A constant that is in range is stamped as Constante so later code can tell it from a
         ' variable.
         If Rot And TipoFound And Not ValorInvalido Then
             'Se for uma Const_Int e se estiver entre os limites do operando
@@ -79,8 +79,8 @@ Public Module modValidacao
                 Else
                     ret = ret & Tipo.ToString & ControlChars.NewLine
                 End If
-                ' This turns enum names into readable text, for example Const_Int becomes "Const
-                ' Int".
+                ' This turns enum names into readable text, for example Const_Str becomes "Const
+                ' Str".
                 ret = ret.Replace("_", " ")
             Next
 
