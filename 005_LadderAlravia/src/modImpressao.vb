@@ -30,7 +30,7 @@ Partial Module modImpressao
     ''' </summary>
     Public Zoom As Byte
     Public FontePequena, FonteMedia, FonteGrande As Font
-    Public Traco As Pen
+    Public Traco As New Pen(Color.Black, 2)
     ''' <summary>
     ''' Page margins in the units of the print Graphics. Margem_S must leave room above the first
     ''' row for the header that Cabecalho draws.
@@ -1058,9 +1058,8 @@ Partial Module modImpressao
     End Sub
 
     ''' <summary>
-    ''' CTD departs from the common layout: the left lead is labelled CD instead of EN, and the
-    ''' right lead Q instead of ENO. Inputs R and PV sit at 65% and 80%, output CV at 65%, read from
-    ''' operands 1 to 3.
+    ''' Same layout as CTU, in the editor's operand order: inputs CD, LD and PV at 60%, 75% and 90%
+    ''' from operands 1 to 3, outputs Q and CV at 60% and 75% from operands 4 and 5.
     ''' </summary>
     Private Sub CTD(ByVal Col As Short, ByVal Lin As Short, ByRef GR As Graphics, ByRef Simbolos(,) As Simbolo)
 
@@ -1081,7 +1080,7 @@ Partial Module modImpressao
         ponto2.X = AreaDes.X + 15
         ponto2.Y = ponto1.Y
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("CD", FontePequena, Brushes.Black, Re1.X, Re1.Y + CInt(Re1.Height * 0.185))
+        GR.DrawString("EN", FontePequena, Brushes.Black, Re1.X, Re1.Y + CInt(Re1.Height * 0.185))
 
         ponto1.X = AreaDes.X + AreaDes.Width - 15
         ponto1.Y = AreaDes.Y + AreaDes.Height / 2
@@ -1089,16 +1088,16 @@ Partial Module modImpressao
         ponto2.Y = ponto1.Y
         GR.DrawLine(Traco, ponto1, ponto2)
 
-        NomeBloco = GR.MeasureString("Q", FontePequena)
-        GR.DrawString("Q", FontePequena, Brushes.Black, CInt(Re1.X + Re1.Width - NomeBloco.Width), Re1.Y + CInt(Re1.Height * 0.185))
+        NomeBloco = GR.MeasureString("ENO", FontePequena)
+        GR.DrawString("ENO", FontePequena, Brushes.Black, CInt(Re1.X + Re1.Width - NomeBloco.Width), Re1.Y + CInt(Re1.Height * 0.185))
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.65
+        ponto1.Y = Re1.Y + Re1.Height * 0.6
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("R", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("CD", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(1)
         Dim Texto1 As String = op.Valor
@@ -1109,12 +1108,12 @@ Partial Module modImpressao
 
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.8
+        ponto1.Y = Re1.Y + Re1.Height * 0.75
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("PV", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("LD", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(2)
         Texto1 = op.Valor
@@ -1124,8 +1123,41 @@ Partial Module modImpressao
         GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X - 1, ponto1.Y - NomeBloco.Height / 2)
 
 
+        ponto1.X = Re1.X - 3
+        ponto1.Y = Re1.Y + Re1.Height * 0.9
+        ponto2.X = Re1.X
+        ponto2.Y = ponto1.Y
+
+        GR.DrawLine(Traco, ponto1, ponto2)
+        GR.DrawString("PV", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+
+        op = Simbolos(Col, Lin).Operandos(3)
+        Texto1 = op.Valor
+
+        NomeBloco = GR.MeasureString(Texto1, FontePequena)
+        ponto1.X = ponto1.X - NomeBloco.Width
+        GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X - 1, ponto1.Y - NomeBloco.Height / 2)
+
+
         ponto1.X = Re1.X + Re1.Width
-        ponto1.Y = Re1.Y + Re1.Height * 0.65
+        ponto1.Y = Re1.Y + Re1.Height * 0.6
+        ponto2.X = Re1.X + Re1.Width + 3
+        ponto2.Y = ponto1.Y
+
+        GR.DrawLine(Traco, ponto1, ponto2)
+
+        NomeBloco = GR.MeasureString("Q", FontePequena)
+        GR.DrawString("Q", FontePequena, Brushes.Black, ponto2.X - NomeBloco.Width - 4, ponto2.Y - NomeBloco.Height / 2)
+
+        op = Simbolos(Col, Lin).Operandos(4)
+        Texto1 = op.Valor
+
+        NomeBloco = GR.MeasureString(Texto1, FontePequena)
+        GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X + 3, ponto1.Y - NomeBloco.Height / 2)
+
+
+        ponto1.X = Re1.X + Re1.Width
+        ponto1.Y = Re1.Y + Re1.Height * 0.75
         ponto2.X = Re1.X + Re1.Width + 3
         ponto2.Y = ponto1.Y
 
@@ -1134,7 +1166,7 @@ Partial Module modImpressao
         NomeBloco = GR.MeasureString("CV", FontePequena)
         GR.DrawString("CV", FontePequena, Brushes.Black, ponto2.X - NomeBloco.Width - 4, ponto2.Y - NomeBloco.Height / 2)
 
-        op = Simbolos(Col, Lin).Operandos(3)
+        op = Simbolos(Col, Lin).Operandos(5)
         Texto1 = op.Valor
 
         NomeBloco = GR.MeasureString(Texto1, FontePequena)
@@ -1245,7 +1277,7 @@ Partial Module modImpressao
     End Sub
 
     ''' <summary>
-    ''' Block titled "REDE" with six inputs, COM, FUN, VLO, TAM, DES and END, at 40% to 90% in 10%
+    ''' Block titled "REDE" with six inputs, COM, FUN, VLO, TAM, VRE and END, at 40% to 90% in 10%
     ''' steps, from operands 1 to 6. It has no output pins. The title rule moves up to 13% to make
     ''' room; in an 80-pixel box the pins fall at 32, 40, 48, 56, 64 and 72.
     ''' </summary>
@@ -1350,7 +1382,7 @@ Partial Module modImpressao
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("DES", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("VRE", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(5)
         Texto1 = op.Valor
@@ -1479,8 +1511,9 @@ Partial Module modImpressao
     End Sub
 
     ''' <summary>
-    ''' PID block with five inputs, VAR, SP, GP, GI and GD, at 40% to 80%, and output OUT at 40%,
-    ''' from operands 1 to 6. The title rule sits at 13%, as in the network block.
+    ''' PID block in the editor's operand order: seven inputs, ID, VAR, SP, GP, GI, GD and TAM, at
+    ''' 35% to 95% from operands 1 to 7, and output OUT at 35% from operand 8. The title rule sits at
+    ''' 13%, as in the network block.
     ''' </summary>
     Private Sub PID(ByVal Col As Short, ByVal Lin As Short, ByRef GR As Graphics, ByRef Simbolos(,) As Simbolo)
 
@@ -1514,12 +1547,12 @@ Partial Module modImpressao
         GR.DrawString("ENO", FontePequena, Brushes.Black, CInt(Re1.X + Re1.Width - NomeBloco.Width), Re1.Y + CInt(Re1.Height * 0.135))
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.4
+        ponto1.Y = Re1.Y + Re1.Height * 0.35
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("VAR", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("ID", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(1)
         Dim Texto1 As String = op.Valor
@@ -1530,12 +1563,12 @@ Partial Module modImpressao
 
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.5
+        ponto1.Y = Re1.Y + Re1.Height * 0.45
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("SP", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("VAR", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(2)
         Texto1 = op.Valor
@@ -1546,12 +1579,12 @@ Partial Module modImpressao
 
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.6
+        ponto1.Y = Re1.Y + Re1.Height * 0.55
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("GP", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("SP", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(3)
         Texto1 = op.Valor
@@ -1562,12 +1595,12 @@ Partial Module modImpressao
 
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.7
+        ponto1.Y = Re1.Y + Re1.Height * 0.65
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("GI", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("GP", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(4)
         Texto1 = op.Valor
@@ -1578,12 +1611,12 @@ Partial Module modImpressao
 
 
         ponto1.X = Re1.X - 3
-        ponto1.Y = Re1.Y + Re1.Height * 0.8
+        ponto1.Y = Re1.Y + Re1.Height * 0.75
         ponto2.X = Re1.X
         ponto2.Y = ponto1.Y
 
         GR.DrawLine(Traco, ponto1, ponto2)
-        GR.DrawString("GD", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+        GR.DrawString("GI", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
 
         op = Simbolos(Col, Lin).Operandos(5)
         Texto1 = op.Valor
@@ -1593,8 +1626,40 @@ Partial Module modImpressao
         GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X - 1, ponto1.Y - NomeBloco.Height / 2)
 
 
+        ponto1.X = Re1.X - 3
+        ponto1.Y = Re1.Y + Re1.Height * 0.85
+        ponto2.X = Re1.X
+        ponto2.Y = ponto1.Y
+
+        GR.DrawLine(Traco, ponto1, ponto2)
+        GR.DrawString("GD", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+
+        op = Simbolos(Col, Lin).Operandos(6)
+        Texto1 = op.Valor
+
+        NomeBloco = GR.MeasureString(Texto1, FontePequena)
+        ponto1.X = ponto1.X - NomeBloco.Width
+        GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X - 1, ponto1.Y - NomeBloco.Height / 2)
+
+
+        ponto1.X = Re1.X - 3
+        ponto1.Y = Re1.Y + Re1.Height * 0.95
+        ponto2.X = Re1.X
+        ponto2.Y = ponto1.Y
+
+        GR.DrawLine(Traco, ponto1, ponto2)
+        GR.DrawString("TAM", FontePequena, Brushes.Black, ponto2.X + 1, ponto2.Y - NomeBloco.Height / 2)
+
+        op = Simbolos(Col, Lin).Operandos(7)
+        Texto1 = op.Valor
+
+        NomeBloco = GR.MeasureString(Texto1, FontePequena)
+        ponto1.X = ponto1.X - NomeBloco.Width
+        GR.DrawString(Texto1, FontePequena, Brushes.Blue, ponto1.X - 1, ponto1.Y - NomeBloco.Height / 2)
+
+
         ponto1.X = Re1.X + Re1.Width
-        ponto1.Y = Re1.Y + Re1.Height * 0.4
+        ponto1.Y = Re1.Y + Re1.Height * 0.35
         ponto2.X = Re1.X + Re1.Width + 3
         ponto2.Y = ponto1.Y
 
@@ -1603,7 +1668,7 @@ Partial Module modImpressao
         NomeBloco = GR.MeasureString("OUT", FontePequena)
         GR.DrawString("OUT", FontePequena, Brushes.Black, ponto2.X - NomeBloco.Width - 3, ponto2.Y - NomeBloco.Height / 2)
 
-        op = Simbolos(Col, Lin).Operandos(6)
+        op = Simbolos(Col, Lin).Operandos(8)
         Texto1 = op.Valor
 
         NomeBloco = GR.MeasureString(Texto1, FontePequena)
