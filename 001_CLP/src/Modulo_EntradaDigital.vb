@@ -33,13 +33,12 @@ Imports System.ComponentModel
     ''' </summary>
     <TypeConverter(GetType(ListaDeBaudRate)), Browsable(True), Category("COM2"), DisplayName("Velocidade COM2"), Description("Velocidade da comunicação.")> Property VelocidadeCOM2() As String
         Get
-            ' The getter assigns Velocidade2_ before returning it, so reading this property can
-            ' change the stored speed. Values not listed in the cases are returned unchanged.
+            ' Each case writes back the same value, so the stored speed is returned unchanged.
             Select Case Velocidade2_
                 Case enuVelocidade.BAUD_1200
                     Velocidade2_ = enuVelocidade.BAUD_1200
                 Case enuVelocidade.BAUD_4800
-                    Velocidade2_ = enuVelocidade.BAUD_2400
+                    Velocidade2_ = enuVelocidade.BAUD_4800
                 Case enuVelocidade.BAUD_9600
                     Velocidade2_ = enuVelocidade.BAUD_9600
                 Case enuVelocidade.BAUD_19200

@@ -871,7 +871,7 @@ Public Class clsInterfaceSerialActi
                 Case enuVelocidade.BAUD_1200
                     Velocidade2_ = enuVelocidade.BAUD_1200
                 Case enuVelocidade.BAUD_4800
-                    Velocidade2_ = enuVelocidade.BAUD_2400
+                    Velocidade2_ = enuVelocidade.BAUD_4800
                 Case enuVelocidade.BAUD_9600
                     Velocidade2_ = enuVelocidade.BAUD_9600
                 Case enuVelocidade.BAUD_19200
