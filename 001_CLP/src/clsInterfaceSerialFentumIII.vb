@@ -25,8 +25,8 @@ Public Class clsInterfaceSerialFentumIII
 	Public Protocolo2_ As modEnum.enuPortocolo = modEnum.enuPortocolo.Modbus_Escravo
 	Public Endereco2_ As Byte = 1
 
-	Public InterfaceRF As Object
 	Public InterfaceRF_ As New clsRF
+	Public InterfaceRF As Object = InterfaceRF_
 
 	Public InterfaceEth As Object
 	Public InterfaceEth_ As New clsInterfaceEthernetFentumII
