@@ -797,9 +797,11 @@ ErrorCom:
 
         Exit Function
 
-' On any exception the message is shown and the function returns Nothing.
+' On any exception the message is shown and the reply is marked as failed with &HFF.
 ErroConexao:
         MsgBox(Err.Description, , "Erro de conexão")
+        FrameRx(0) = &HFF
+        SendFrame = FrameRx
 
     End Function
 
