@@ -201,6 +201,7 @@ Public Class ProtocoloSerial
         Dim FrameRead As Byte() = New Byte(0) {}
         Dim ByteEnviadoOk As Boolean
         Dim BCC As Byte = &H0
+        Dim ErroBCC As Boolean
 
         frmStatus.ExibirStatus("")
 
@@ -211,12 +212,12 @@ Public Class ProtocoloSerial
                 If networkStream.CanWrite And networkStream.CanRead Then
                     portocom = networkStream
                 Else
-                    If Not networkStream.CanRead Then
+                    If Not networkStream.CanWrite Then
                         frmStatus.NovaLinha("Não é possível enviar dados para " & IP_)
                         frmStatus.OpErro()
                         tcpClient.Close()
                     Else
-                        If Not networkStream.CanWrite Then
+                        If Not networkStream.CanRead Then
                             frmStatus.NovaLinha("Não é possível ler dados de " & IP_)
                             frmStatus.OpErro()
                             tcpClient.Close()
@@ -265,7 +266,8 @@ Public Class ProtocoloSerial
                                 frmStatus.NovaLinha("Erro de comunicação. A resposta do CLP está incorreta.")
                                 frmStatus.OpErro()
                                 frmStatus.FecharStatus(False, True)
-                                Exit Do
+                                Timer.Enabled = False
+                                GoTo ErrorCom
                             End If
                         End If
                     Else
@@ -279,7 +281,8 @@ Public Class ProtocoloSerial
                                     frmStatus.NovaLinha("Erro de comunicação. A resposta do CLP está incorreta.")
                                     frmStatus.OpErro()
                                     frmStatus.FecharStatus(False, True)
-                                    Exit Do
+                                    Timer.Enabled = False
+                                    GoTo ErrorCom
                                 End If
 
                             End If
@@ -340,7 +343,8 @@ Public Class ProtocoloSerial
                                     frmStatus.NovaLinha("Erro de comunicação. A resposta do CLP está incorreta.")
                                     frmStatus.OpErro()
                                     frmStatus.FecharStatus(False, True)
-                                    Exit Do
+                                    Timer.Enabled = False
+                                    GoTo ErrorCom
                                 End If
                             End If
                         Else
@@ -352,7 +356,8 @@ Public Class ProtocoloSerial
                                         frmStatus.NovaLinha("Erro de comunicação. A resposta do CLP está incorreta.")
                                         frmStatus.OpErro()
                                         frmStatus.FecharStatus(False, True)
-                                        Exit Do
+                                        Timer.Enabled = False
+                                        GoTo ErrorCom
                                     End If
                                 End If
                             End If
@@ -392,7 +397,7 @@ Public Class ProtocoloSerial
                             ByteEnviadoOk = True
                         Else
                             Timer.Enabled = False
-                            ByteEnviadoOk = False
+                            ErroBCC = True
                         End If
                     End If
                 Else
@@ -402,7 +407,7 @@ Public Class ProtocoloSerial
                                 ByteEnviadoOk = True
                             Else
                                 Timer.Enabled = False
-                                ByteEnviadoOk = False
+                                ErroBCC = True
                             End If
                         End If
                     End If
@@ -410,7 +415,7 @@ Public Class ProtocoloSerial
             Loop
 
             If Not Timer.Enabled Then
-                If Not ByteEnviadoOk Then
+                If ErroBCC Then
                     frmStatus.NovaLinha("Erro de comunicação. Erro de CHECKSUM.")
                     frmStatus.OpErro()
                     frmStatus.FecharStatus(False, True)
@@ -436,7 +441,7 @@ Public Class ProtocoloSerial
 
         End If
 
-' Reached by GoTo after a timeout; the result has already been set to False.
+' Reached by GoTo after a timeout or a wrong echo; the result is False.
 ErrorCom:
 
     End Function
@@ -464,7 +469,7 @@ ErrorCom:
 
         Dim data(3) As Byte
         ' data(0) gets the high byte and data(1) the low byte; 1000 gives 3 and 232.
-        data(0) = CInt(NumeroBytes \ 256)
+        data(0) = CInt((NumeroBytes \ 256) And 255)
         data(1) = CInt(NumeroBytes And 255)
 
 
@@ -487,7 +492,7 @@ ErrorCom:
         Dim data(3) As Byte
         ' Carries the upper part of NumeroBytes; BytesBaixosDoPrograma carries the lower part.
         data(0) = CInt(NumeroBytes \ 16777216)
-        data(1) = CInt(NumeroBytes \ 65536)
+        data(1) = CInt((NumeroBytes \ 65536) And 255)
 
         If ComandoEscrita(EnderecoCPU, modEnum.enuProtocolo.BytesProgH, data, 400).Length > 1 Then
             BytesAltosDoPrograma = True
@@ -712,11 +717,11 @@ ErrorCom:
                 If networkStream.CanWrite And networkStream.CanRead Then
                     portocom = networkStream
                 Else
-                    If Not networkStream.CanRead Then
+                    If Not networkStream.CanWrite Then
                         MsgBox("Não é possível enviar dados para " & IP_)
                         tcpClient.Close()
                     Else
-                        If Not networkStream.CanWrite Then
+                        If Not networkStream.CanRead Then
                             MsgBox("Não é possivel ler dados de " & IP_)
                             tcpClient.Close()
                         End If
