@@ -6,7 +6,7 @@ Public Class ListaDePortasCOM
 	''' added or removed.
 	''' </summary>
 	Public Overrides Function GetStandardValues(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.ComponentModel.TypeConverter.StandardValuesCollection
-		Dim Arr(My.Computer.Ports.SerialPortNames.Count) As String
+		Dim Arr(My.Computer.Ports.SerialPortNames.Count - 1) As String
 		Dim I As Integer
 		For I = 0 To My.Computer.Ports.SerialPortNames.Count - 1
 			Arr(I) = My.Computer.Ports.SerialPortNames.Item(I)
