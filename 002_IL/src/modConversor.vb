@@ -213,36 +213,36 @@ Public Module modConversor
 
         For y As Integer = 0 To Simbolos.GetLength(1) - 1
             For x As Integer = 0 To Simbolos.GetLength(0) - 1
-                If Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
-                    If Simbolos(x, y).Tipo = CLP.modEnum.enuTipo_de_simbolo.Contato_Aberto_Borda_Pos Then Origem_Paralela = True Else Origem_Paralela = False
+                If Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
+                    If Simbolos(x, y).Tipo = CLP.modEnum.enuTipo_de_simbolo.NF Then Origem_Paralela = True Else Origem_Paralela = False
 
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato
                     Chave += 1
                     Exp.Key = Chave
                     ' The blank mnemonic later becomes LD, LDI, AND, ANI, OR or ORI, depending on
                     ' where the contact ends up.
-                    Exp.NovaInst("", Simbolos(x, y).Operandos, Origem_Paralela, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                    Exp.NovaInst("", Simbolos(x, y).Operandos, Origem_Paralela, CLP.modEnum.enuClasse_do_simbolo.Contato)
                     Contatos.Add(Exp, Exp.Key)
-                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida
                     Chave += 1
                     Exp.Key = Chave
-                    Exp.NovaInst("OUT", Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina)
+                    Exp.NovaInst("OUT", Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Saida)
                     Contatos.Add(Exp, Exp.Key)
-                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco And Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Linha Then
+                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco And Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Parte_De_Bloco Then
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco
                     Chave += 1
                     Exp.Key = Chave
-                    Exp.NovaInst(Simbolos(x, y).Tipo.ToString, Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco)
+                    Exp.NovaInst(Simbolos(x, y).Tipo.ToString, Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Bloco)
                     Contatos.Add(Exp, Exp.Key)
                 End If
             Next
@@ -289,15 +289,15 @@ Public Module modConversor
                     Op1.EnderecoAbsoluto = 0
                     Op1.Erro = False
                     Op1.Nome = "%S0"
-                    Op1.Tipo = CLP.modEnum.enuTipos_De_Dados.BOOL
-                    Op1.Tipos_De_Dados.Add(CLP.modEnum.enuTipos_De_Dados.BOOL)
+                    Op1.Tipo = CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema
+                    Op1.Tipos_De_Dados.Add(CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema)
                     Op1.Valor = "?"
                     Op1.ValorTexto = ""
                     Op1.VMax = 0
                     Op1.VMin = 0
                     Inst.Operandos.Add(Op1)
                     Expressao.Instrucoes.Add(Inst, , 1)
-                    Expressao.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato
+                    Expressao.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato
 
                 End If
             End If
@@ -319,7 +319,7 @@ Public Module modConversor
         If Busca2Nos Then
             For Each ExpAtual In exp
                 If (No2 = ExpAtual.No1 Or No2 = ExpAtual.No2) And Chave <> ExpAtual.Key Then
-                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                         Paralelas += 1
                     Else
                         Serie += 1
@@ -337,7 +337,7 @@ Public Module modConversor
         Else
             For Each ExpAtual In exp
                 If No2 = ExpAtual.No1 And Chave <> ExpAtual.Key Then
-                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                         Paralelas += 1
                     Else
                         Serie += 1
@@ -364,22 +364,22 @@ Public Module modConversor
         Dim inst_cont As Integer
 
         For Each Exp_Compara1 In Exp
-            If Exp_Compara1.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+            If Exp_Compara1.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                 For Each Exp_Compara2 In Exp
-                    If Exp_Compara2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                    If Exp_Compara2.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                         If Exp_Compara1.No1 = Exp_Compara2.No1 And Exp_Compara1.No2 = Exp_Compara2.No2 _
                         And Exp_Compara1.Key <> Exp_Compara2.Key Then
 
                             If Exp_Compara2.Instrucoes.Count = 1 Then
                                 Inst = Exp_Compara2.Instrucoes.Item(1)
                                 If Inst.Negado Then
-                                    Exp_Compara1.NovaInst("ORI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst("ORI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 Else
-                                    Exp_Compara1.NovaInst("OR", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst("OR", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 End If
                                 For inst_cont = 2 To (Exp_Compara2.Instrucoes.Count)
                                     Inst = Exp_Compara2.Instrucoes.Item(inst_cont)
-                                    Exp_Compara1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 Next
                             Else
                                 Exp_Compara1.NovasInstrucoes(Exp_Compara2.Instrucoes, "ORB")
@@ -406,18 +406,18 @@ Public Module modConversor
         Dim inst_cont As Integer
 
         For Each Exp_Comp1 In Exp
-            If Exp_Comp1.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+            If Exp_Comp1.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                 For Each Exp_Comp2 In Exp
                     Dim Pronto As Boolean = False
                     If Exp_Comp1.No2 = Exp_Comp2.No1 And Exp_Comp1.Key <> Exp_Comp2.Key Then
-                        If Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco Then
+                        If Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco Then
                             If Not MultConexao(Exp_Comp1.No2, True, Exp_Comp1.Key, Exp) Then
                                 Exp_Comp1.Instrucoes.Add(Exp_Comp2.Instrucoes.Item(1))
                                 Exp_Comp1.No2 = Exp_Comp2.No2
                                 Exp.Remove(Exp_Comp2.Key)
                                 Achou_Serie = True
                             End If
-                        ElseIf Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                        ElseIf Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                             If Not MultConexao(Exp_Comp1.No2, True, Exp_Comp1.Key, Exp) Then
                                 ' Blocks are not counted, so a contact already carrying blocks
                                 ' still joins as a single AND or ANI. A larger sub-circuit is kept
@@ -425,13 +425,13 @@ Public Module modConversor
                                 If Numero_De_Instrucoes_Tipo_Contato(Exp_Comp2) = 1 Then
                                     Inst = Exp_Comp2.Instrucoes.Item(1)
                                     If Inst.Negado Then
-                                        Exp_Comp1.NovaInst("ANI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst("ANI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     Else
-                                        Exp_Comp1.NovaInst("AND", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst("AND", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     End If
                                     For inst_cont = 2 To (Exp_Comp2.Instrucoes.Count)
                                         Inst = Exp_Comp2.Instrucoes.Item(inst_cont)
-                                        Exp_Comp1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     Next
                                 Else
                                     Exp_Comp1.NovasInstrucoes(Exp_Comp2.Instrucoes, "ANB")
@@ -478,7 +478,7 @@ Public Module modConversor
         Dim inst As clsInstrucao
         Dim Pronto As Boolean
         For Each Exp In Contatos
-            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                 If No = Exp.No1 Then
                     inst = Exp.Instrucoes.Item(1)
                     Expressao.Instrucoes.Add(inst)
@@ -498,7 +498,7 @@ Public Module modConversor
         Dim inst As clsInstrucao
         Dim Pronto As Boolean
         For Each Exp In Contatos
-            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco Then
+            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco Then
                 If No = Exp.No1 Then
                     inst = Exp.Instrucoes.Item(1)
                     Expressao.Instrucoes.Add(inst)
@@ -609,7 +609,7 @@ Public Module modConversor
                             End If
                             For x = 2 To Exp.Instrucoes.Count
                                 inst = Exp.Instrucoes.Item(x)
-                                Exp.NovaInst(inst.Intrucao, inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                Exp.NovaInst(inst.Intrucao, inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                             Next
                         End If
 
@@ -634,10 +634,10 @@ Public Module modConversor
                 For Each inst In Exp.Instrucoes
                     If Inicio Then
                         If Numero_De_Instrucoes_Tipo_Contato(Exp) = 1 Then
-                            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato And inst.Negado = True Then
+                            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato And inst.Negado = True Then
                                 inst.Intrucao = "ANI"
                                 inst.Classe = clsInstrucao.enuClasse_do_simbolo.Contato
-                            ElseIf Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                            ElseIf Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                                 inst.Intrucao = "AND"
                                 inst.Classe = clsInstrucao.enuClasse_do_simbolo.Contato
                             End If
@@ -693,7 +693,7 @@ Public Module modConversor
         Log += vbCrLf & "SIMBOLOS:" & vbCrLf
         For y As Integer = 0 To Simbolos.GetLength(1) - 1
             For x As Integer = 0 To Simbolos.GetLength(0) - 1
-                If Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Sem_Tipo And _
+                If Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.NOP And _
                     Simbolos(x, y).Tipo <> 7 And _
                     Simbolos(x, y).Tipo <> 4 Then
                     Log += vbCrLf & "       " & "Nó1:" & Simbolos(x, y).No1.ToString & "       " & "Nó2:" & Simbolos(x, y).No2.ToString
@@ -751,11 +751,11 @@ Public Module modConversor
                 Else
                     For Each Op In Inst.Operandos
                         EnderecoVar(Variaveis, Op)
-                        ' Literals print their value, WORD variables their text from table column
+                        ' Literals print their value, Texto variables their text from table column
                         ' 3, and everything else its address.
-                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.DINT Then
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante Then
                             IL_String += " " & Op.Valor.ToString()
-                        ElseIf Op.Tipo = CLP.modEnum.enuTipos_De_Dados.WORD Then
+                        ElseIf Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Texto Then
                             IL_String += " " & Op.ValorTexto.ToString()
                         Else
                             IL_String += " " & Op.Endereco.ToString()
@@ -858,10 +858,10 @@ Public Module modConversor
     ''' left as it was.
     ''' </summary>
     Private Sub EnderecoVar(ByRef Variaveis As System.Array, ByRef Op As CLP.clsOperando)
-        ' A numeric operand is a literal, typed DINT with address 0. "?" marks an unset operand
+        ' A numeric operand is a literal, typed Constante with address 0. "?" marks an unset operand
         ' and is left untouched.
         If IsNumeric(Op.Valor) Then
-            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.DINT
+            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante
             Op.Endereco = 0
             Op.EnderecoAbsoluto = 0
             Exit Sub
@@ -870,7 +870,7 @@ Public Module modConversor
         End If
         For i As Integer = 0 To UBound(Variaveis, 2)
             If Variaveis(0, i) = Op.Valor Then
-                If Variaveis(2, i) = CLP.modEnum.enuTipos_De_Dados.WORD Then
+                If Variaveis(2, i) = CLP.modEnum.enuTipos_De_Dados.Texto Then
                     Op.ValorTexto = Variaveis(3, i)
                 Else
                     Op.Endereco = Variaveis(1, i)
