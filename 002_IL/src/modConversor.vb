@@ -54,8 +54,9 @@ Public Module modConversor
                         Nos(i).Ref = Mesmo_No.Ref
                     ElseIf Mesmo_No.Ref <> "" And Nos(i).Ref <> "" Then
                         'Caso 3
+                        Dim RefAntiga As String = Nos(i).Ref
                         For t = 0 To Nos.GetLength(0) - 2
-                            If Nos(t).Ref = Nos(i).Ref Then
+                            If Nos(t).Ref = RefAntiga Then
                                 Nos(t).Ref = Mesmo_No.Ref
                             End If
                         Next
@@ -683,11 +684,11 @@ Public Module modConversor
     End Function
 
     ''' <summary>
-    ''' Overwrites C:\&lt;NomeArq&gt;.txt with the grid's node pairs and the node table, spare
+    ''' Overwrites &lt;NomeArq&gt;.txt in the temporary folder with the grid's node pairs and the node table, spare
     ''' element included.
     ''' </summary>
     Public Sub Debug_Nós(ByVal NomeArq As String)
-        Dim LogFile As String = "C:\" & NomeArq & ".txt"
+        Dim LogFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), NomeArq & ".txt")
         Dim Log As String
 
         Log += vbCrLf & "SIMBOLOS:" & vbCrLf
@@ -711,8 +712,8 @@ Public Module modConversor
 
     Public Sub Debug_Exp(ByRef Exp As Collection, ByVal numero As Integer)
         ' i is still 0 when LadderToIL calls this, so each conversion overwrites
-        ' C:\DegubExpresssoes0.txt.
-        Dim LogFile As String = "C:\DegubExpresssoes" & numero & ".txt"
+        ' DegubExpresssoes0.txt in the temporary folder.
+        Dim LogFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "DegubExpresssoes" & numero & ".txt")
         Dim Log As String
         Dim Op As New CLP.clsOperando
         Dim Expressao As clsExpressao
@@ -756,7 +757,7 @@ Public Module modConversor
                         If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante Then
                             IL_String += " " & Op.Valor.ToString()
                         ElseIf Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Texto Then
-                            IL_String += " " & Op.ValorTexto.ToString()
+                            IL_String += " " & Op.ValorTexto
                         Else
                             IL_String += " " & Op.Endereco.ToString()
                         End If
