@@ -770,6 +770,71 @@ Public Module modConversor
     End Function
 
     ''' <summary>
+    ''' Turns the expressions of one routine into byte frames, one Collection per expression, in
+    ''' the order of IL (ROT, rungs, END). Each instruction gives its opcode (Numero_Instrucao) and
+    ''' then its operands. ROT, CAL and END take six values: the negated opcode as a marker, the
+    ''' routine id and four address slots that EderecaRotinas fills. Any other operand gives its type
+    ''' (enuTipos_De_Dados) and four big-endian bytes, the absolute address of a variable or the
+    ''' value of a literal; a Texto variable then adds the length of its text and the text
+    ''' (Latin-1, at most 255 characters). Unknown names and "?" keep what the operand holds, so an
+    ''' invalid program still gives values from 0 to 255.
+    ''' </summary>
+    Public Function Frame_IL(ByRef IL As Collection, ByRef Variaveis As System.Array, Subrotinas As System.Array) As Collection
+        Dim Frames As New Collection
+        Dim Expressao As clsExpressao
+        Dim Op As CLP.clsOperando
+        Dim Inst As clsInstrucao
+
+        For Each Expressao In IL
+            Dim Frame As New Collection
+            For Each Inst In Expressao.Instrucoes
+                If Inst.Intrucao = "ROT" Or Inst.Intrucao = "CAL" Or Inst.Intrucao = "END" Then
+                    Dim Id As Byte = 0
+                    If Inst.Operandos.Count > 0 Then
+                        Op = Inst.Operandos.Item(1)
+                        EnderecoRot(Subrotinas, Op)
+                        If IsNumeric(Op.Endereco) AndAlso CDbl(Op.Endereco) >= 0 AndAlso CDbl(Op.Endereco) <= 255 Then Id = CByte(Op.Endereco)
+                    End If
+                    Frame.Add(-CInt(Numero_Instrucao(Inst.Intrucao)))
+                    Frame.Add(Id)
+                    AdicionaBytes(Frame, 0)
+                Else
+                    Frame.Add(Numero_Instrucao(Inst.Intrucao))
+                    For Each Op In Inst.Operandos
+                        EnderecoVar(Variaveis, Op)
+                        Dim Valor As Integer = Op.EnderecoAbsoluto
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante AndAlso IsNumeric(Op.Valor) Then
+                            Valor = CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, Fix(CDbl(Op.Valor)))))
+                        End If
+                        Frame.Add(CByte(Op.Tipo And &HFF))
+                        AdicionaBytes(Frame, Valor)
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Texto Then
+                            Dim Texto As String = Op.ValorTexto & ""
+                            If Texto.Length > 255 Then Texto = Texto.Substring(0, 255)
+                            Frame.Add(CByte(Texto.Length))
+                            For Each B As Byte In System.Text.Encoding.GetEncoding(28591).GetBytes(Texto)
+                                Frame.Add(B)
+                            Next
+                        End If
+                    Next
+                End If
+            Next
+            Frames.Add(Frame)
+        Next
+        Return Frames
+    End Function
+
+    ''' <summary>
+    ''' Appends Valor as four big-endian bytes, two's complement for negative values.
+    ''' </summary>
+    Private Sub AdicionaBytes(ByRef Frame As Collection, ByVal Valor As Integer)
+        Frame.Add(CByte((Valor >> 24) And &HFF))
+        Frame.Add(CByte((Valor >> 16) And &HFF))
+        Frame.Add(CByte((Valor >> 8) And &HFF))
+        Frame.Add(CByte(Valor And &HFF))
+    End Sub
+
+    ''' <summary>
     ''' Patches routine addresses into the frames. A value of -129 marks a routine start and is
     ''' followed by the routine's id and four address slots. Negated, it gives 129, the code
     ''' Numero_Instrucao returns for ROT.
