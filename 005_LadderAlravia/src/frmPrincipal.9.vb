@@ -631,7 +631,6 @@ Partial Public Class frmPrincipal
         ChangeStatus(Erro)
     End Sub
 
-    Private Delegate Sub ChangeButtonDelegate(ByVal Item As ToolStripButton)
     Private Sub ChangeButton(ByVal Item As ToolStripButton)
         If ToolStrip2.InvokeRequired Then
             ' The error events may arrive off the UI thread. The call is re-invoked on the form's
