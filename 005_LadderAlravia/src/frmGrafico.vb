@@ -123,7 +123,7 @@ Public Class frmGrafico
     Private Sub btnPlayPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlayPause.Click
         If btnPlayPause.Text = "Play" Then
             ' While FinalizarThread is True, Play does nothing and the button keeps its text.
-            If FinalizarThread = False Then 'testo se a thread de historico foi iniciada
+            If modHistorico.FinalizarThread = False Then 'testo se a thread de historico foi iniciada
                 btnPlayPause.Text = "Pause"
                 ' Read again on every Play so a changed sampling period takes effect.
                 Timer1.Interval = TempoAmostragemHistorico * 1000

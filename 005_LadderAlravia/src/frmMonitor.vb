@@ -113,7 +113,7 @@ Public Class frmMonitor
         ' by the tag in column 2.
         If e.RowIndex >= 0 And e.ColumnIndex = 0 Then
             If dtgTAgs.Item(1, e.RowIndex).Value <> "" Then
-                If Remover_var(dtgTAgs.Item(2, e.RowIndex).Value) Then
+                If modMonitor.Remover_var(dtgTAgs.Item(2, e.RowIndex).Value) Then
                     ' Reloading the list offers the removed variable again.
                     CarregaVar()
                     Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.MC, True)
@@ -131,7 +131,7 @@ Public Class frmMonitor
     Private Sub btnAdicionar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdicionar.Click
         ' Text typed without matching an item gives no selected index and adds nothing.
         If cmbVar.SelectedIndex >= 0 Then
-            If Adicionar_var(CStr(cmbVar.Items(cmbVar.SelectedIndex))) Then
+            If modMonitor.Adicionar_var(CStr(cmbVar.Items(cmbVar.SelectedIndex))) Then
                 Dim VarRowIndexPOS As Integer
                 Dim DtgSelectedRowPOS As Integer
                 If dtgTAgs.RowCount > 1 Then
@@ -174,7 +174,7 @@ Public Class frmMonitor
         If e.KeyData = Keys.Enter Then
             If cmbVar.SelectedIndex >= 0 Then
                 ' Same steps as btnAdicionar_Click.
-                If Adicionar_var(CStr(cmbVar.Items(cmbVar.SelectedIndex))) Then
+                If modMonitor.Adicionar_var(CStr(cmbVar.Items(cmbVar.SelectedIndex))) Then
                     Dim VarRowIndexPOS As Integer
                     Dim DtgSelectedRowPOS As Integer
                     If dtgTAgs.RowCount > 1 Then

@@ -388,8 +388,8 @@ Partial Public Class frmPrincipal
                 ' selected grid, then started again.
                 If tsbMonitorarPrograma.Checked = True Then
                     tmrMonitor.Enabled = False
-                    PararDeMonitorar()
-                    Monitorar(ModMaster, Grid, Variaveis)
+                    modMonitor.PararDeMonitorar()
+                    modMonitor.Monitorar(ModMaster, Grid, Variaveis)
                     tmrMonitor.Enabled = True
                 End If
             End If
