@@ -206,10 +206,6 @@ Partial Public Class frmPrincipal
         Grid.Novo_Simbolo(3, 1)
     End Sub
 
-    Private Sub tsbBlocoADD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Grid.Novo_Simbolo(9, 3)
-    End Sub
-
     Private Sub tsbLinha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLinha.Click
         Grid.Ligacao_Horizontal()
     End Sub
@@ -268,14 +264,6 @@ Partial Public Class frmPrincipal
 
         End If
 
-    End Sub
-
-    Private Sub ToolStripButton5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Grid.Ctrl_V()
-    End Sub
-
-    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Grid.Ctrl_C()
     End Sub
 
 

@@ -344,15 +344,7 @@ Partial Public Class frmPrincipal
         Process.Start(Application.StartupPath & "\Manual Controlador Programável Conn-FLEX.pdf")
     End Sub
 
-    Private Sub ManualControladorConnFLEXToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Process.Start(Application.StartupPath & "\Manual Controlador Programável Conn-FLEX.pdf")
-    End Sub
-
     Private Sub ManualIHMToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ManualIHMToolStripMenuItem.Click
-        Process.Start(Application.StartupPath & "\Manual Interface Homem Máquina IHM Easy View.pdf")
-    End Sub
-
-    Private Sub ManualIHMEasyViewToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Process.Start(Application.StartupPath & "\Manual Interface Homem Máquina IHM Easy View.pdf")
     End Sub
 
