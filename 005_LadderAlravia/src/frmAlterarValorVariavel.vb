@@ -61,20 +61,12 @@ Public Class frmAlterarValorVariavel
     End Sub
 
     ''' <summary>
-    ''' Variables with an empty name or one of the listed types are left out, so they can never be
-    ''' picked in the tag column.
+    ''' Variables with an empty name are left out, so they can never be picked in the tag column.
     ''' </summary>
     Public Function Lista_Nome_Das_Variaveis() As Collection
         Dim c As New Collection
         For Each v As clsVariavel In Variaveis
-            If v.Nome <> "" And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.intPulsoAnterior And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.ReceitaValor And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.EspecialDiaHora And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.EspecialProduto And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.EspecialBalanca And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.EspecialMisturador And _
-            v.Tipo <> modEnum.enuTipos_De_Dados.EspeciaBatelada_Variaveis Then
+            If v.Nome <> "" Then
 
                 c.Add(v.Nome)
             End If
@@ -147,21 +139,21 @@ Public Class frmAlterarValorVariavel
         vmin = 0
         If Not IsNothing(v) Then
             Select Case v.Tipo
-                Case modEnum.enuTipos_De_Dados.intByte
+                Case modEnum.enuTipos_De_Dados.Memorias_8_bits
                     vMax = 255
-                Case modEnum.enuTipos_De_Dados.intByteSaida
+                Case modEnum.enuTipos_De_Dados.Saidas_Analogicas
                     vMax = 255
-                Case modEnum.enuTipos_De_Dados.booEntrada
+                Case modEnum.enuTipos_De_Dados.Entradas_Digitais
                     vMax = 1
-                Case modEnum.enuTipos_De_Dados.intBit
+                Case modEnum.enuTipos_De_Dados.Memorias_bits
                     vMax = 1
-                Case modEnum.enuTipos_De_Dados.Tempo
+                Case modEnum.enuTipos_De_Dados.Acumulador_timers
                     vMax = 4095
-                Case modEnum.enuTipos_De_Dados.booSaida
+                Case modEnum.enuTipos_De_Dados.Saidas_Digitais
                     vMax = 1
-                Case modEnum.enuTipos_De_Dados.NW
+                Case modEnum.enuTipos_De_Dados.Memorias_16_bits
                     vMax = 65535
-                Case modEnum.enuTipos_De_Dados.EntradaAnalogica, modEnum.enuTipos_De_Dados.NH, modEnum.enuTipos_De_Dados.NG
+                Case modEnum.enuTipos_De_Dados.Entradas_Analogicas, modEnum.enuTipos_De_Dados.Memorias_retentivas_16_bits, modEnum.enuTipos_De_Dados.Memorias_32_bits_unsigned
                     vMax = 65535
                 Case Else
             End Select
@@ -219,43 +211,43 @@ Public Class frmAlterarValorVariavel
                 ' Every write is read back into ValorMonitorado; types without a case send
                 ' nothing.
                 Select Case v.Tipo
-                    Case modEnum.enuTipos_De_Dados.booSaida
+                    Case modEnum.enuTipos_De_Dados.Saidas_Digitais
                         iEndereco = 0 + v.EnderecoAbsoluto
                         Modmaster.EscreverBit(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerSaidaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.booEntrada
+                    Case modEnum.enuTipos_De_Dados.Entradas_Digitais
                         iEndereco = 1000 + v.EnderecoAbsoluto
                         Modmaster.EscreverBit(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.intBit
+                    Case modEnum.enuTipos_De_Dados.Memorias_bits
                         iEndereco = 5000 + v.EnderecoAbsoluto
                         Modmaster.EscreverBit(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.intByte
+                    Case modEnum.enuTipos_De_Dados.Memorias_8_bits
                         iEndereco = 0 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.intByteSaida
+                    Case modEnum.enuTipos_De_Dados.Saidas_Analogicas
                         iEndereco = 3000 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.EntradaAnalogica
+                    Case modEnum.enuTipos_De_Dados.Entradas_Analogicas
                         iEndereco = 4000 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.NG
+                    Case modEnum.enuTipos_De_Dados.Memorias_32_bits_unsigned
                         iEndereco = 7000 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Tempo
+                    Case modEnum.enuTipos_De_Dados.Acumulador_timers
                         iEndereco = 8500 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.NW
+                    Case modEnum.enuTipos_De_Dados.Memorias_16_bits
                         iEndereco = 9000 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.NH
+                    Case modEnum.enuTipos_De_Dados.Memorias_retentivas_16_bits
                         iEndereco = 9500 + v.EnderecoAbsoluto
                         Modmaster.EscreverWord(iEndereco, x)
                         v.ValorMonitorado = Modmaster.LerWord(iEndereco)

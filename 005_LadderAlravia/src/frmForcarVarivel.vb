@@ -23,16 +23,13 @@ Public Class frmForcarVarivel
         cont_aux = 0
         For Each var In Variaveis
             cont_aux = cont_aux + 1
-            ' Only named variables get a row; function blocks, constants, Modbus mappings and
-            ' timers are left out.
-            If var.Nome <> "" And var.Tipo <> enuTipos_De_Dados.Bloco_Funcao Then
-                If var.Tipo <> enuTipos_De_Dados.Constante And var.Tipo <> enuTipos_De_Dados.Modbus_Master_Write Then
-                    If var.Tipo <> enuTipos_De_Dados.Modbus_Slave_Read And var.Tipo <> enuTipos_De_Dados.Modbus_Slave_Write And var.Tipo <> enuTipos_De_Dados.TON And var.Tipo <> enuTipos_De_Dados.TOF Then
-                        Me.dtgSetVar.Rows.Add(var.Nome, var.Endereco, var.ValorMonitorado, "Enviar")
-                        ' The value cell starts at "0", replacing the monitored value just added,
-                        ' so pressing Enviar without editing writes 0.
-                        Me.dtgSetVar.Item(2, Me.dtgSetVar.Rows.Count - 1).Value = "0"
-                    End If
+            ' Only named variables get a row; function blocks and constants are left out.
+            If var.Nome <> "" And var.Tipo <> enuTipos_De_Dados.Rotina Then
+                If var.Tipo <> enuTipos_De_Dados.Constante Then
+                    Me.dtgSetVar.Rows.Add(var.Nome, var.Endereco, var.ValorMonitorado, "Enviar")
+                    ' The value cell starts at "0", replacing the monitored value just added,
+                    ' so pressing Enviar without editing writes 0.
+                    Me.dtgSetVar.Item(2, Me.dtgSetVar.Rows.Count - 1).Value = "0"
                 End If
             End If
         Next
@@ -70,16 +67,16 @@ Public Class frmForcarVarivel
         tempMinimo = 0
         If Not IsNothing(var) Then
             Select Case var.Tipo
-                Case enuTipos_De_Dados.Bobina : tempMaximo = 65535
-                Case enuTipos_De_Dados.Contador : tempMaximo = 4095
-                Case enuTipos_De_Dados.Contato : tempMaximo = 65535
-                Case enuTipos_De_Dados.Double_Word : tempMaximo = 65535
-                Case enuTipos_De_Dados.Entrada_Analogica : tempMaximo = 1
-                Case enuTipos_De_Dados.Entrada_Digital : tempMaximo = 1
-                Case enuTipos_De_Dados.Saida_Analógica : tempMaximo = 255
-                Case enuTipos_De_Dados.Saida_Digital : tempMaximo = 1
-                Case enuTipos_De_Dados.Saida_PWM : tempMaximo = 255
-                Case enuTipos_De_Dados.Word : tempMaximo = 65535
+                Case enuTipos_De_Dados.Memorias_retentivas_16_bits : tempMaximo = 65535
+                Case enuTipos_De_Dados.Acumulador_timers : tempMaximo = 4095
+                Case enuTipos_De_Dados.Memorias_16_bits : tempMaximo = 65535
+                Case enuTipos_De_Dados.Memorias_32_bits_unsigned : tempMaximo = 65535
+                Case enuTipos_De_Dados.Memorias_bits : tempMaximo = 1
+                Case enuTipos_De_Dados.Entradas_Digitais : tempMaximo = 1
+                Case enuTipos_De_Dados.Memorias_8_bits : tempMaximo = 255
+                Case enuTipos_De_Dados.Saidas_Digitais : tempMaximo = 1
+                Case enuTipos_De_Dados.Saidas_Analogicas : tempMaximo = 255
+                Case enuTipos_De_Dados.Entradas_Analogicas : tempMaximo = 65535
             End Select
         End If
 
@@ -136,43 +133,43 @@ Public Class frmForcarVarivel
                 ' Bit types send any nonzero value as True. Types with no case write nothing, and
                 ' the grid gets the earlier monitored value.
                 Select Case var.Tipo
-                    Case enuTipos_De_Dados.Saida_Digital
+                    Case enuTipos_De_Dados.Saidas_Digitais
                         Endereco_Absoluto = 0 + var.EnderecoAbsoluto
                         Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
                         var.ValorMonitorado = Modmaster.LerSaidaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Entrada_Digital
+                    Case enuTipos_De_Dados.Entradas_Digitais
                         Endereco_Absoluto = 1000 + var.EnderecoAbsoluto
                         Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
                         var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Entrada_Analogica
+                    Case enuTipos_De_Dados.Memorias_bits
                         Endereco_Absoluto = 5000 + var.EnderecoAbsoluto
                         Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
                         var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Saida_Analógica
+                    Case enuTipos_De_Dados.Memorias_8_bits
                         Endereco_Absoluto = 0 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Saida_PWM
+                    Case enuTipos_De_Dados.Saidas_Analogicas
                         Endereco_Absoluto = 3000 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Word
+                    Case enuTipos_De_Dados.Entradas_Analogicas
                         Endereco_Absoluto = 4000 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Double_Word
+                    Case enuTipos_De_Dados.Memorias_32_bits_unsigned
                         Endereco_Absoluto = 7000 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Contador
+                    Case enuTipos_De_Dados.Acumulador_timers
                         Endereco_Absoluto = 8500 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Contato
+                    Case enuTipos_De_Dados.Memorias_16_bits
                         Endereco_Absoluto = 9000 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Bobina
+                    Case enuTipos_De_Dados.Memorias_retentivas_16_bits
                         Endereco_Absoluto = 9500 + var.EnderecoAbsoluto
                         Modmaster.EscreverWord(Endereco_Absoluto, valor)
                         var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)

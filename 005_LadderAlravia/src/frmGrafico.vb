@@ -102,15 +102,15 @@ Public Class frmGrafico
     Private Function normaliza(ByRef var As CLP.clsVariavel, ByVal valor As Long) As Long
         'função que normaliza o valor pelo fundo de escala do gráfico
         Select Case var.Tipo
-            Case CLP.modEnum.enuTipos_De_Dados.bool, CLP.modEnum.enuTipos_De_Dados.short, CLP.modEnum.enuTipos_De_Dados.int, CLP.modEnum.enuTipos_De_Dados.long 'int de 32 bits
+            Case CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema, CLP.modEnum.enuTipos_De_Dados.Entradas_Digitais, CLP.modEnum.enuTipos_De_Dados.Saidas_Digitais, CLP.modEnum.enuTipos_De_Dados.Memorias_bits, CLP.modEnum.enuTipos_De_Dados.Memorias_bits_retentivos, CLP.modEnum.enuTipos_De_Dados.Memorias_32_bits_unsigned, CLP.modEnum.enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned 'int de 32 bits
                 ' Dividing by 1 leaves only the multiply: 3 with full scale 1000 plots as 3000.
                 Return CLng(valor / 1 * numFE.Value)
-            Case CLP.modEnum.enuTipos_De_Dados.byte, CLP.modEnum.enuTipos_De_Dados.sbyte, CLP.modEnum.enuTipos_De_Dados.nibble 'byte de 8 bit
+            Case CLP.modEnum.enuTipos_De_Dados.Memorias_8_bits_retentivos, CLP.modEnum.enuTipos_De_Dados.Memorias_8_bits, CLP.modEnum.enuTipos_De_Dados.Bytes_do_sistema 'byte de 8 bit
                 ' Example: 128 with full scale 1000 gives CLng(128 / 255 * 1000) = 502.
                 Return CLng(valor / (2 ^ 8 - 1) * numFE.Value)
-            Case CLP.modEnum.enuTipos_De_Dados.ushort, CLP.modEnum.enuTipos_De_Dados.uint, CLP.modEnum.enuTipos_De_Dados.word, CLP.modEnum.enuTipos_De_Dados.dword 'int de 16 bit
+            Case CLP.modEnum.enuTipos_De_Dados.Acumulador_timers, CLP.modEnum.enuTipos_De_Dados.Acumulador_contador, CLP.modEnum.enuTipos_De_Dados.Memorias_retentivas_16_bits, CLP.modEnum.enuTipos_De_Dados.Memorias_16_bits 'int de 16 bit
                 Return CLng(valor / (2 ^ 16 - 1) * numFE.Value)
-            Case CLP.modEnum.enuTipos_De_Dados.ubyte, CLP.modEnum.enuTipos_De_Dados.Tipo_Byte
+            Case CLP.modEnum.enuTipos_De_Dados.Entradas_Analogicas, CLP.modEnum.enuTipos_De_Dados.Saidas_Analogicas
                 ' Example: 4095 plots at exactly the full scale.
                 Return CLng(valor / (2 ^ 12 - 1) * numFE.Value)
         End Select

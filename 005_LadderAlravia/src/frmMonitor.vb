@@ -53,7 +53,7 @@ Public Class frmMonitor
                 IgnorarEfeitoSelecaoPelaVarTickFirstRow = -1
             End If
         End If
-        Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.MC, True)
+        Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.Memorias_bits, True)
         TextBox1.Text = Carrega_DataHora_Monitor()
         TextBox2.Text = Carrega_Varredura_Monitor()
         TextBox3.Text = Carrega_Status_Com1()
@@ -116,7 +116,7 @@ Public Class frmMonitor
                 If modMonitor.Remover_var(dtgTAgs.Item(2, e.RowIndex).Value) Then
                     ' Reloading the list offers the removed variable again.
                     CarregaVar()
-                    Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.MC, True)
+                    Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.Memorias_bits, True)
                     If cmbVar.Items.Count > 0 Then
                         cmbVar.Text = CStr(cmbVar.Items(0))
                     Else
@@ -148,7 +148,7 @@ Public Class frmMonitor
                 End If
 
                 CarregaVar()
-                Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.BOOL, True)
+                Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema, True)
                 If cmbVar.Items.Count > 0 Then
                     cmbVar.Text = CStr(cmbVar.Items(0))
                 Else
@@ -191,7 +191,7 @@ Public Class frmMonitor
                     End If
 
                     CarregaVar()
-                    Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.BOOL, True)
+                    Carrega_DataView_Tags_Monitor(dtgTAgs, CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema, True)
                     If cmbVar.Items.Count > 0 Then
                         cmbVar.Text = CStr(cmbVar.Items(0))
                     Else

@@ -120,83 +120,83 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub tsbADD_Click(sender As Object, e As EventArgs) Handles tsbADD.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Soma, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.ADD, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbSUB_Click(sender As Object, e As EventArgs) Handles tsbSUB.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Subtracao, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.SUBB, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbMUL_Click(sender As Object, e As EventArgs) Handles tsbMUL.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Multiplicacao, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.MUL, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbDIV_Click(sender As Object, e As EventArgs) Handles tsbDIV.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Divisao, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.DIV, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbCTU_Click(sender As Object, e As EventArgs) Handles tsbCTU.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.CTU, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.CTU, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbCTD_Click(sender As Object, e As EventArgs) Handles tsbCTD.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.CTD, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.CTD, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbTON_Click(sender As Object, e As EventArgs) Handles tsbTON.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.TON, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.TON, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbTOF_Click(sender As Object, e As EventArgs) Handles tsbTOF.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.TOF, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.TOF, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbMove_Click(sender As Object, e As EventArgs) Handles tsbMove.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Mover, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.MOVE, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbReadSD_Click(sender As Object, e As EventArgs) Handles tsbReadSD.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.ReadCartao, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.RSD, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbWriteSD_Click(sender As Object, e As EventArgs) Handles tsbWriteSD.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.WriteCartao, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.WSD, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbRS_Click(sender As Object, e As EventArgs) Handles tsbRS.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.RS, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.RS, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbEQ_Click(sender As Object, e As EventArgs) Handles tsbEQ.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Igual, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.EQ, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbGT_Click(sender As Object, e As EventArgs) Handles tsbGT.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.MaiorQue, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.GT, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbLT_Click(sender As Object, e As EventArgs) Handles tsbLT.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.MenorQue, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.LT, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbPID_Click_1(sender As Object, e As EventArgs) Handles tsbPID.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.PID, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.PID, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbIHM_Click_1(sender As Object, e As EventArgs) Handles tsbIHM.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.IHM, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.IHM, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbRede_Click_1(sender As Object, e As EventArgs) Handles tsbRede.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Rede, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.Rede, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbCall_Click(sender As Object, e As EventArgs) Handles tsbCall.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Call_, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.CAL, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub tsbEnd_Click(sender As Object, e As EventArgs)
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.CustomFunction, enuClasse_do_simbolo.Operacao)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.ENDD, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles tsbCopiar.Click

@@ -22,17 +22,17 @@ Partial Public Class frmPrincipal
             ' Critical style gives only an OK button, so this is a warning rather than a choice;
             ' the description and the refresh below always follow it.
             If MsgBox("Atenção. A alteração da CPU pode mudar o número de entradas e saídas do CLP e também afetar as variávies.", MsgBoxStyle.Critical, "Aviso") = MsgBoxResult.Ok Then
-                If Config.CPU = CLP.modEnum.enuTipoCPU.cpuEntryLevel Then
+                If Config.CPU = CLP.modEnum.enuTipoCPU.ConnFLEX Then
                     txtComentario.Text = TextoConnFlex
-                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuTrinium_01 Then
+                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Trinium_CPU1A Then
                     txtComentario.Text = TextoTriniumCP1
-                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuTrinium_02 Then
+                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Trinium_CPU1B Then
                     txtComentario.Text = TextoTriniumCP2
-                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumI Then
+                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_I Then
                     txtComentario.Text = TextoFentumI
-                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumII Then
+                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_II Then
                     txtComentario.Text = TextoFentumII
-                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumIII Then
+                ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_III Then
                     txtComentario.Text = TextoFentumIII
                 End If
                 ' The same refresh runs after a bus module change, so the bus, the tree and the
@@ -45,16 +45,16 @@ Partial Public Class frmPrincipal
 
             ' Value is an Object compared with the enum, which relies on late-bound comparison
             ' being allowed in this file.
-            If e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.md_ED_01 Then
+            If e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.ED01 Then
                 txtComentario.Text = TextoModuloED01
-            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.md_SD_01 Then
+            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.SD01 Then
                 txtComentario.Text = TextoModuloSD01
-            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_01 Then
+            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.ESA01 Then
                 txtComentario.Text = TextoModuloESA01
-            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_Fentum_01 Then
+            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.HIBRIDO_1 Then
                 ' Both Fentum expansion modules show the same description text.
                 txtComentario.Text = "8 entradas digitais 24Vcc, 8 saídas digitais a relé, 6 entradas analógicas 4-20mA, 2 saídas analógicas 4-20mA."
-            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_Fentum_02 Then
+            ElseIf e.ChangedItem.Value = CLP.modEnum.enuTipoDeModulo.HIBRIDO_2 Then
                 txtComentario.Text = "8 entradas digitais 24Vcc, 8 saídas digitais a relé, 6 entradas analógicas 4-20mA, 2 saídas analógicas 4-20mA."
             Else
                 txtComentario.Text = ""
@@ -80,29 +80,29 @@ Partial Public Class frmPrincipal
         Dim strTag As String = e.NewSelection.Label.Substring(0, 3)
 
         If strTag = "CPU" Then
-            If Config.CPU = CLP.modEnum.enuTipoCPU.cpuEntryLevel Then
+            If Config.CPU = CLP.modEnum.enuTipoCPU.ConnFLEX Then
                 txtComentario.Text = TextoConnFlex
-            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuTrinium_01 Then
+            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Trinium_CPU1A Then
                 txtComentario.Text = TextoTriniumCP1
-            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuTrinium_02 Then
+            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Trinium_CPU1B Then
                 txtComentario.Text = TextoTriniumCP2
-            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumI Then
+            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_I Then
                 txtComentario.Text = TextoFentumI
-            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumII Then
+            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_II Then
                 txtComentario.Text = TextoFentumII
-            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.cpuFentumIII Then
+            ElseIf Config.CPU = CLP.modEnum.enuTipoCPU.Fentum_III Then
                 txtComentario.Text = TextoFentumIII
             End If
         ElseIf strTag = "Bar" Then
-            If e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.md_ED_01 Then
+            If e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.ED01 Then
                 txtComentario.Text = TextoModuloED01
-            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.md_SD_01 Then
+            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.SD01 Then
                 txtComentario.Text = TextoModuloSD01
-            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_01 Then
+            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.ESA01 Then
                 txtComentario.Text = TextoModuloESA01
-            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_Fentum_01 Then
+            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.HIBRIDO_1 Then
                 txtComentario.Text = "8 entradas digitais 24Vcc, 8 saídas digitais a relé, 6 entradas analógicas 4-20mA, 2 saídas analógicas 4-20mA."
-            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.md_ESA_Fentum_02 Then
+            ElseIf e.NewSelection.Value = CLP.modEnum.enuTipoDeModulo.HIBRIDO_2 Then
                 txtComentario.Text = "8 entradas digitais 24Vcc, 8 saídas digitais a relé, 6 entradas analógicas 4-20mA, 2 saídas analógicas 4-20mA."
             Else
                 txtComentario.Text = ""

@@ -442,15 +442,15 @@ Partial Public Class frmPrincipal
 
 
     Private Sub NAToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles NAToolStripMenuItem.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.NA, enuClasse_do_simbolo.Basico)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.NA, enuClasse_do_simbolo.Contato)
     End Sub
 
     Private Sub NFToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles NFToolStripMenuItem.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.NF, enuClasse_do_simbolo.Basico)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.NF, enuClasse_do_simbolo.Contato)
     End Sub
 
     Private Sub SaídaToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaídaToolStripMenuItem.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.Bobina, enuClasse_do_simbolo.Basico)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.SAIDA, enuClasse_do_simbolo.Saida)
     End Sub
 
     Private Sub ConexãoHorizontalToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ConexãoHorizontalToolStripMenuItem.Click
@@ -485,7 +485,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub BlocoSUBToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BlocoSUBToolStripMenuItem.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.SUB, enuClasse_do_simbolo.Bloco)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.SUBB, enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub BlocoMULToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BlocoMULToolStripMenuItem.Click
@@ -556,7 +556,7 @@ Partial Public Class frmPrincipal
 #End Region
 #Region "Sub Rotinas"
     Private Sub BlocoCALLToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BlocoCALLToolStripMenuItem.Click
-        Grid.Novo_Simbolo(enuTipo_de_simbolo.CALL, enuClasse_do_simbolo.Bloco)
+        Grid.Novo_Simbolo(enuTipo_de_simbolo.CAL, enuClasse_do_simbolo.Bloco)
     End Sub
 #End Region
 

@@ -381,21 +381,21 @@ Partial Public Class frmPrincipal
 
 
     Private Sub MOVEXToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles MOVEXToolStripMenuItem5.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoMoveX, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.MOVX, CLP.modEnum.enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub BlocoBITToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles BlocoBITToolStripMenuItem5.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoBit, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BIT, CLP.modEnum.enuClasse_do_simbolo.Bloco)
 
     End Sub
 
     Private Sub tsbMoveX_Click(sender As Object, e As EventArgs) Handles tsbMoveX.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoMoveX, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.MOVX, CLP.modEnum.enuClasse_do_simbolo.Bloco)
 
     End Sub
 
     Private Sub tsbBit_Click(sender As Object, e As EventArgs) Handles tsbBit.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoBit, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BIT, CLP.modEnum.enuClasse_do_simbolo.Bloco)
     End Sub
 
 

@@ -16,47 +16,47 @@ Module modForm
         Lista.Clear()
 
         Lista.Items.Add("1", "Entradas Digitais : " & CPU.CPU_Selecionada.entradas_digitais, 0)
-        Lista.Items(0).Tag = enuTipos_De_Dados.Entrada_Digital
+        Lista.Items(0).Tag = enuTipos_De_Dados.Entradas_Digitais
         Lista.Items.Add("2", "Saidas Digitais : " & CPU.CPU_Selecionada.Saidas_Digitais, 0)
-        Lista.Items(1).Tag = enuTipos_De_Dados.Saida_Digital
+        Lista.Items(1).Tag = enuTipos_De_Dados.Saidas_Digitais
 
         Lista.Items.Add("3", "Memórias bits : " & CPU.CPU_Selecionada.Memorias_bits, 0)
-        Lista.Items(2).Tag = enuTipos_De_Dados.Memoria_Bit
+        Lista.Items(2).Tag = enuTipos_De_Dados.Memorias_bits
         Lista.Items.Add("4", "Memórias bits retentivas : " & CPU.CPU_Selecionada.Memorias_bits_retentivos, 0)
-        Lista.Items(3).Tag = enuTipos_De_Dados.Memoria_Bit_Retentiva
+        Lista.Items(3).Tag = enuTipos_De_Dados.Memorias_bits_retentivos
 
         Lista.Items.Add("5", "Memórias 8 bits : " & CPU.CPU_Selecionada.Memorias_8_bits, 0)
-        Lista.Items(4).Tag = enuTipos_De_Dados.Memoria_8_Bit
+        Lista.Items(4).Tag = enuTipos_De_Dados.Memorias_8_bits
         Lista.Items.Add("6", "Memórias 8 bits retentivas : " & CPU.CPU_Selecionada.Memorias_8_bits_retentivos, 0)
-        Lista.Items(5).Tag = enuTipos_De_Dados.Memoria_8_Bits_Retentivo
+        Lista.Items(5).Tag = enuTipos_De_Dados.Memorias_8_bits_retentivos
 
         Lista.Items.Add("7", "Memórias 16 bits : " & CPU.CPU_Selecionada.Memorias_16_bits, 0)
-        Lista.Items(6).Tag = enuTipos_De_Dados.Memoria_16_Bit
+        Lista.Items(6).Tag = enuTipos_De_Dados.Memorias_16_bits
         Lista.Items.Add("8", "Memórias 16 bits retentivas : " & CPU.CPU_Selecionada.Memorias_retentivas_16_bits, 0)
-        Lista.Items(7).Tag = enuTipos_De_Dados.Memoria_16_Bits_Retentivo
+        Lista.Items(7).Tag = enuTipos_De_Dados.Memorias_retentivas_16_bits
 
         Lista.Items.Add("9", "Memórias 32 bits unsigned : " & CPU.CPU_Selecionada.Memorias_32_bits_unsigned, 0)
-        Lista.Items(8).Tag = enuTipos_De_Dados.Memoria_Unsigned_Integer_32
+        Lista.Items(8).Tag = enuTipos_De_Dados.Memorias_32_bits_unsigned
         Lista.Items.Add("10", "Memórias 32 bits unsigned retentivas : " & CPU.CPU_Selecionada.Memorias_retentivas_32_bits_unsigned, 0)
-        Lista.Items(9).Tag = enuTipos_De_Dados.Memoria_Unsigned_Integer_32_Retentiva
+        Lista.Items(9).Tag = enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned
 
         Lista.Items.Add("11", "Acumulador Timers : " & CPU.CPU_Selecionada.Acumulador_timers, 0)
-        Lista.Items(10).Tag = enuTipos_De_Dados.Acumulador_Temporizador
+        Lista.Items(10).Tag = enuTipos_De_Dados.Acumulador_timers
         Lista.Items.Add("12", "Acumulador contador : " & CPU.CPU_Selecionada.Acumulador_contador, 0)
         Lista.Items(11).Tag = enuTipos_De_Dados.Acumulador_Contador
 
         Lista.Items.Add("13", "Entrada Analógica : " & CPU.CPU_Selecionada.Entradas_Analogicas, 0)
-        Lista.Items(12).Tag = enuTipos_De_Dados.Entrada_Analogica
+        Lista.Items(12).Tag = enuTipos_De_Dados.Entradas_Analogicas
         Lista.Items.Add("14", "Saida Analógica : " & CPU.CPU_Selecionada.Saidas_Analogicas, 0)
-        Lista.Items(13).Tag = enuTipos_De_Dados.Saida_Analogica
+        Lista.Items(13).Tag = enuTipos_De_Dados.Saidas_Analogicas
 
 
         Lista.Items.Add("15", "Bits do sistema : " & CPU.CPU_Selecionada.Bits_do_sistema, 0)
-        Lista.Items(14).Tag = enuTipos_De_Dados.Memoria_System_Bit
+        Lista.Items(14).Tag = enuTipos_De_Dados.Bits_do_sistema
         Lista.Items.Add("16", "Bytes do sistema : " & CPU.CPU_Selecionada.Bytes_do_sistema, 0)
-        Lista.Items(15).Tag = enuTipos_De_Dados.Memoria_System_Byte
+        Lista.Items(15).Tag = enuTipos_De_Dados.Bytes_do_sistema
         Lista.Items.Add("17", "Bloco de Texto : " & CPU.CPU_Selecionada.blocos_de_texto, 0)
-        Lista.Items(16).Tag = enuTipos_De_Dados.Bloco_de_texto
+        Lista.Items(16).Tag = enuTipos_De_Dados.Texto
 
     End Sub
 
@@ -69,13 +69,13 @@ Module modForm
         Dim c As New Collection
         For Each var As clsVariavel In Variaveis
             If var.Nome <> "" And
-            var.Tipo <> enuTipos_De_Dados.Entrada_Digital And
-            var.Tipo <> enuTipos_De_Dados.Entrada_Analogica And
-            var.Tipo <> enuTipos_De_Dados.Memoria_System_Byte And
-            var.Tipo <> enuTipos_De_Dados.Memoria_System_Bit And
-            var.Tipo <> enuTipos_De_Dados.Bloco_de_texto And
-            var.Tipo <> enuTipos_De_Dados.Memoria_Unsigned_Integer_32 And
-            var.Tipo <> enuTipos_De_Dados.Memoria_Unsigned_Integer_32_Retentiva Then
+            var.Tipo <> enuTipos_De_Dados.Entradas_Digitais And
+            var.Tipo <> enuTipos_De_Dados.Entradas_Analogicas And
+            var.Tipo <> enuTipos_De_Dados.Bytes_do_sistema And
+            var.Tipo <> enuTipos_De_Dados.Bits_do_sistema And
+            var.Tipo <> enuTipos_De_Dados.Texto And
+            var.Tipo <> enuTipos_De_Dados.Memorias_32_bits_unsigned And
+            var.Tipo <> enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned Then
 
                 c.Add(var.Nome)
 
@@ -97,38 +97,38 @@ Module modForm
         Lista.Clear()
 
         Lista.Items.Add("1", "Entradas Digitais : " & CPU.CPU_Selecionada.entradas_digitais, 0)
-        Lista.Items(0).Tag = enuTipos_De_Dados.Entrada_Digital
+        Lista.Items(0).Tag = enuTipos_De_Dados.Entradas_Digitais
         Lista.Items.Add("2", "Saidas Digitais : " & CPU.CPU_Selecionada.Saidas_Digitais, 0)
-        Lista.Items(1).Tag = enuTipos_De_Dados.Saida_Digital
+        Lista.Items(1).Tag = enuTipos_De_Dados.Saidas_Digitais
 
         Lista.Items.Add("3", "Memórias bits : " & CPU.CPU_Selecionada.Memorias_bits, 0)
-        Lista.Items(2).Tag = enuTipos_De_Dados.Memoria_Bit
+        Lista.Items(2).Tag = enuTipos_De_Dados.Memorias_bits
         Lista.Items.Add("4", "Memórias bits retentivas : " & CPU.CPU_Selecionada.Memorias_bits_retentivos, 0)
-        Lista.Items(3).Tag = enuTipos_De_Dados.Memoria_Bit_Retentiva
+        Lista.Items(3).Tag = enuTipos_De_Dados.Memorias_bits_retentivos
 
         Lista.Items.Add("5", "Memórias 8 bits : " & CPU.CPU_Selecionada.Memorias_8_bits, 0)
-        Lista.Items(4).Tag = enuTipos_De_Dados.Memoria_8_Bit
+        Lista.Items(4).Tag = enuTipos_De_Dados.Memorias_8_bits
         Lista.Items.Add("6", "Memórias 8 bits retentivas : " & CPU.CPU_Selecionada.Memorias_8_bits_retentivos, 0)
-        Lista.Items(5).Tag = enuTipos_De_Dados.Memoria_8_Bits_Retentivo
+        Lista.Items(5).Tag = enuTipos_De_Dados.Memorias_8_bits_retentivos
 
         Lista.Items.Add("7", "Memórias 16 bits : " & CPU.CPU_Selecionada.Memorias_16_bits, 0)
-        Lista.Items(6).Tag = enuTipos_De_Dados.Memoria_16_Bit
+        Lista.Items(6).Tag = enuTipos_De_Dados.Memorias_16_bits
         Lista.Items.Add("8", "Memórias 16 bits retentivas : " & CPU.CPU_Selecionada.Memorias_retentivas_16_bits, 0)
-        Lista.Items(7).Tag = enuTipos_De_Dados.Memoria_16_Bits_Retentivo
+        Lista.Items(7).Tag = enuTipos_De_Dados.Memorias_retentivas_16_bits
 
         Lista.Items.Add("11", "Acumulador Timers : " & CPU.CPU_Selecionada.Acumulador_timers, 0)
-        Lista.Items(8).Tag = enuTipos_De_Dados.Acumulador_Temporizador
+        Lista.Items(8).Tag = enuTipos_De_Dados.Acumulador_timers
         Lista.Items.Add("12", "Acumulador contador : " & CPU.CPU_Selecionada.Acumulador_contador, 0)
         Lista.Items(9).Tag = enuTipos_De_Dados.Acumulador_Contador
 
         Lista.Items.Add("13", "Entrada Analógica : " & CPU.CPU_Selecionada.Entradas_Analogicas, 0)
-        Lista.Items(10).Tag = enuTipos_De_Dados.Entrada_Analogica
+        Lista.Items(10).Tag = enuTipos_De_Dados.Entradas_Analogicas
         Lista.Items.Add("14", "Saida Analógica : " & CPU.CPU_Selecionada.Saidas_Analogicas, 0)
-        Lista.Items(11).Tag = enuTipos_De_Dados.Saida_Analogica
+        Lista.Items(11).Tag = enuTipos_De_Dados.Saidas_Analogicas
         Lista.Items.Add("15", "Bits do sistema : " & CPU.CPU_Selecionada.Bits_do_sistema, 0)
-        Lista.Items(12).Tag = enuTipos_De_Dados.Memoria_System_Bit
+        Lista.Items(12).Tag = enuTipos_De_Dados.Bits_do_sistema
         Lista.Items.Add("16", "Bytes do sistema : " & CPU.CPU_Selecionada.Bytes_do_sistema, 0)
-        Lista.Items(13).Tag = enuTipos_De_Dados.Memoria_System_Byte
+        Lista.Items(13).Tag = enuTipos_De_Dados.Bytes_do_sistema
 
 
     End Sub
@@ -452,85 +452,85 @@ Module modForm
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Acumulador_Temporizador
+            Case enuTipos_De_Dados.Acumulador_timers
 
                 If Cria_Memorias_Acumulador_Timers(Data.Rows.Count, CPU.Acumulador_timers) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Entrada_Analogica
+            Case enuTipos_De_Dados.Entradas_Analogicas
 
                 If Cria_Memorias_Entrada_Analogica(Data.Rows.Count, CPU.Entradas_Analogicas) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Entrada_Digital
+            Case enuTipos_De_Dados.Entradas_Digitais
 
                 If Cria_Entradas_Digitais(Data.Rows.Count, CPU.Entradas_Digitais) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_16_Bit
+            Case enuTipos_De_Dados.Memorias_16_bits
 
                 If Cria_Memorias_16bits(Data.Rows.Count, CPU.Memorias_16_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_Unsigned_Integer_32
+            Case enuTipos_De_Dados.Memorias_32_bits_unsigned
 
                 If Cria_Memorias_32bits_Unsigned(Data.Rows.Count, CPU.Memorias_32_bits_unsigned) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_8_Bit
+            Case enuTipos_De_Dados.Memorias_8_bits
 
                 If Cria_Memorias_8bits(Data.Rows.Count, CPU.Memorias_8_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_8_Bits_Retentivo
+            Case enuTipos_De_Dados.Memorias_8_bits_retentivos
 
                 If Cria_Memorias_8bits_Retentivos(Data.Rows.Count, CPU.Memorias_8_bits_retentivos) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_Bit
+            Case enuTipos_De_Dados.Memorias_bits
 
                 If Cria_Memorias_Bits(Data.Rows.Count, CPU.Memorias_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_Bit_Retentiva
+            Case enuTipos_De_Dados.Memorias_bits_retentivos
 
                 If Cria_Memorias_Bits_Retentivos(Data.Rows.Count, CPU.Memorias_bits_retentivos) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_16_Bits_Retentivo
+            Case enuTipos_De_Dados.Memorias_retentivas_16_bits
 
                 If Cria_Memorias_16bits_Retentivos(Data.Rows.Count, CPU.Memorias_retentivas_16_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Memoria_Unsigned_Integer_32_Retentiva
+            Case enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned
 
                 If Cria_Memorias_32bits_Unsigned_Retentiva(Data.Rows.Count, CPU.Memorias_retentivas_32_bits_unsigned) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Saida_Analogica
+            Case enuTipos_De_Dados.Saidas_Analogicas
 
                 If Cria_Memorias_Saida_Analogica(Data.Rows.Count, CPU.Saidas_Analogicas) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Saida_Digital
+            Case enuTipos_De_Dados.Saidas_Digitais
 
                 If Cria_Saidas_Digitais(Data.Rows.Count, CPU.Saidas_Digitais) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
-            Case enuTipos_De_Dados.Bloco_de_texto
+            Case enuTipos_De_Dados.Texto
                 If Cria_Blocos_de_Texto(Data.Rows.Count, CPU.Blocos_de_texto) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
@@ -574,7 +574,7 @@ Module modForm
             Case 2
                 ' Comments on text blocks are cut to 20 characters; other types keep the whole
                 ' cell value.
-                If var.Tipo = enuTipos_De_Dados.Bloco_de_texto Then
+                If var.Tipo = enuTipos_De_Dados.Texto Then
                     If Data(Coluna, Linha).Value <> Nothing Then
                         If Data(Coluna, Linha).Value.ToString.Length > 20 Then
                             var.Comentario = Data(Coluna, Linha).Value.ToString.Substring(0, 20)

@@ -275,7 +275,7 @@ Trata:
         Dim i As Integer = 12
         For i = 12 To 15
             Dim var As New CLP.clsVariavel
-            var.Tipo = CLP.modEnum.enuTipos_De_Dados.Bit
+            var.Tipo = CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema
             var.Nome = ""
             var.Valor = 0
             var.Endereco = "%S" & i
@@ -302,7 +302,7 @@ Trata:
         Dim i As Integer = 12
         For i = 12 To 14
             Dim var As New CLP.clsVariavel
-            var.Tipo = CLP.modEnum.enuTipos_De_Dados.Byte
+            var.Tipo = CLP.modEnum.enuTipos_De_Dados.Bytes_do_sistema
             var.Nome = ""
             var.Valor = 0
             var.Endereco = "%B" & i
