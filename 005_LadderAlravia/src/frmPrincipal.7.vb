@@ -68,6 +68,28 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
+    ''' <summary>
+    ''' Sums the I/O channels of the modules fitted in slots 0 to 15 into the selected CPU's counts,
+    ''' which the variable table reads to offer I/O addresses. Empty slots are Nothing.
+    ''' </summary>
+    Private Sub ContabilizaIO()
+        Dim ED, SD, EA, SA As Integer
+        Dim Modulo As Object
+        For i As Integer = 0 To 15
+            Modulo = CallByName(Config.CPU_Selecionada, "Modulo" & i, CallType.Get)
+            If Not IsNothing(Modulo) Then
+                ED += Modulo.Entradas_Digitais
+                SD += Modulo.Saidas_Digitais
+                EA += Modulo.Entradas_Analogicas
+                SA += Modulo.Saidas_Analogicas
+            End If
+        Next
+        Config.CPU_Selecionada.Entradas_Digitais = ED
+        Config.CPU_Selecionada.Saidas_Digitais = SD
+        Config.CPU_Selecionada.Entradas_Analogicas = EA
+        Config.CPU_Selecionada.Saidas_Analogicas = SA
+    End Sub
+
     Private Sub trvConfig_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvConfig.AfterSelect
         SelecionaObjetoPropertyGrid(e.Node.Text, e.Node.Tag)
     End Sub
