@@ -18,7 +18,7 @@ Public Class frmStatusMem
         lblTamanho.Text = "Tamanho do programa: " & bytes & " bytes"
         If Memoria > 0 Then
             lblUso.Text = "Memória de programa usada: " & Format(bytes / Memoria * 100, "0.000") & "% de " & Memoria \ (1024 * 1024) & "MB"
-            pgbMemoria.Value = Math.Min(100, CInt(Math.Ceiling(bytes / Memoria * 100)))
+            pgbMemoria.Value = Math.Min(100, CInt(bytes / Memoria * 100))
         Else
             lblUso.Text = "Memória de programa do modelo não informada."
             pgbMemoria.Visible = False
