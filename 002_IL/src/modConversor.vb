@@ -54,8 +54,9 @@ Public Module modConversor
                         Nos(i).Ref = Mesmo_No.Ref
                     ElseIf Mesmo_No.Ref <> "" And Nos(i).Ref <> "" Then
                         'Caso 3
+                        Dim RefAntiga As String = Nos(i).Ref
                         For t = 0 To Nos.GetLength(0) - 2
-                            If Nos(t).Ref = Nos(i).Ref Then
+                            If Nos(t).Ref = RefAntiga Then
                                 Nos(t).Ref = Mesmo_No.Ref
                             End If
                         Next
@@ -213,36 +214,36 @@ Public Module modConversor
 
         For y As Integer = 0 To Simbolos.GetLength(1) - 1
             For x As Integer = 0 To Simbolos.GetLength(0) - 1
-                If Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
-                    If Simbolos(x, y).Tipo = CLP.modEnum.enuTipo_de_simbolo.Contato_Aberto_Borda_Pos Then Origem_Paralela = True Else Origem_Paralela = False
+                If Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
+                    If Simbolos(x, y).Tipo = CLP.modEnum.enuTipo_de_simbolo.NF Then Origem_Paralela = True Else Origem_Paralela = False
 
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato
                     Chave += 1
                     Exp.Key = Chave
                     ' The blank mnemonic later becomes LD, LDI, AND, ANI, OR or ORI, depending on
                     ' where the contact ends up.
-                    Exp.NovaInst("", Simbolos(x, y).Operandos, Origem_Paralela, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                    Exp.NovaInst("", Simbolos(x, y).Operandos, Origem_Paralela, CLP.modEnum.enuClasse_do_simbolo.Contato)
                     Contatos.Add(Exp, Exp.Key)
-                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida
                     Chave += 1
                     Exp.Key = Chave
-                    Exp.NovaInst("OUT", Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina)
+                    Exp.NovaInst("OUT", Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Saida)
                     Contatos.Add(Exp, Exp.Key)
-                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco And Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Linha Then
+                ElseIf Simbolos(x, y).Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco And Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Parte_De_Bloco Then
                     Exp = New clsExpressao
                     Exp.No1 = Simbolos(x, y).No1
                     Exp.No2 = Simbolos(x, y).No2
-                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco
+                    Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco
                     Chave += 1
                     Exp.Key = Chave
-                    Exp.NovaInst(Simbolos(x, y).Tipo.ToString, Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco)
+                    Exp.NovaInst(Simbolos(x, y).Tipo.ToString, Simbolos(x, y).Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Bloco)
                     Contatos.Add(Exp, Exp.Key)
                 End If
             Next
@@ -289,15 +290,15 @@ Public Module modConversor
                     Op1.EnderecoAbsoluto = 0
                     Op1.Erro = False
                     Op1.Nome = "%S0"
-                    Op1.Tipo = CLP.modEnum.enuTipos_De_Dados.BOOL
-                    Op1.Tipos_De_Dados.Add(CLP.modEnum.enuTipos_De_Dados.BOOL)
+                    Op1.Tipo = CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema
+                    Op1.Tipos_De_Dados.Add(CLP.modEnum.enuTipos_De_Dados.Bits_do_sistema)
                     Op1.Valor = "?"
                     Op1.ValorTexto = ""
                     Op1.VMax = 0
                     Op1.VMin = 0
                     Inst.Operandos.Add(Op1)
                     Expressao.Instrucoes.Add(Inst, , 1)
-                    Expressao.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato
+                    Expressao.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato
 
                 End If
             End If
@@ -319,7 +320,7 @@ Public Module modConversor
         If Busca2Nos Then
             For Each ExpAtual In exp
                 If (No2 = ExpAtual.No1 Or No2 = ExpAtual.No2) And Chave <> ExpAtual.Key Then
-                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                         Paralelas += 1
                     Else
                         Serie += 1
@@ -337,7 +338,7 @@ Public Module modConversor
         Else
             For Each ExpAtual In exp
                 If No2 = ExpAtual.No1 And Chave <> ExpAtual.Key Then
-                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+                    If ExpAtual.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                         Paralelas += 1
                     Else
                         Serie += 1
@@ -364,22 +365,22 @@ Public Module modConversor
         Dim inst_cont As Integer
 
         For Each Exp_Compara1 In Exp
-            If Exp_Compara1.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+            If Exp_Compara1.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                 For Each Exp_Compara2 In Exp
-                    If Exp_Compara2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                    If Exp_Compara2.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                         If Exp_Compara1.No1 = Exp_Compara2.No1 And Exp_Compara1.No2 = Exp_Compara2.No2 _
                         And Exp_Compara1.Key <> Exp_Compara2.Key Then
 
                             If Exp_Compara2.Instrucoes.Count = 1 Then
                                 Inst = Exp_Compara2.Instrucoes.Item(1)
                                 If Inst.Negado Then
-                                    Exp_Compara1.NovaInst("ORI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst("ORI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 Else
-                                    Exp_Compara1.NovaInst("OR", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst("OR", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 End If
                                 For inst_cont = 2 To (Exp_Compara2.Instrucoes.Count)
                                     Inst = Exp_Compara2.Instrucoes.Item(inst_cont)
-                                    Exp_Compara1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                    Exp_Compara1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                 Next
                             Else
                                 Exp_Compara1.NovasInstrucoes(Exp_Compara2.Instrucoes, "ORB")
@@ -406,18 +407,18 @@ Public Module modConversor
         Dim inst_cont As Integer
 
         For Each Exp_Comp1 In Exp
-            If Exp_Comp1.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+            If Exp_Comp1.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                 For Each Exp_Comp2 In Exp
                     Dim Pronto As Boolean = False
                     If Exp_Comp1.No2 = Exp_Comp2.No1 And Exp_Comp1.Key <> Exp_Comp2.Key Then
-                        If Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco Then
+                        If Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco Then
                             If Not MultConexao(Exp_Comp1.No2, True, Exp_Comp1.Key, Exp) Then
                                 Exp_Comp1.Instrucoes.Add(Exp_Comp2.Instrucoes.Item(1))
                                 Exp_Comp1.No2 = Exp_Comp2.No2
                                 Exp.Remove(Exp_Comp2.Key)
                                 Achou_Serie = True
                             End If
-                        ElseIf Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                        ElseIf Exp_Comp2.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                             If Not MultConexao(Exp_Comp1.No2, True, Exp_Comp1.Key, Exp) Then
                                 ' Blocks are not counted, so a contact already carrying blocks
                                 ' still joins as a single AND or ANI. A larger sub-circuit is kept
@@ -425,13 +426,13 @@ Public Module modConversor
                                 If Numero_De_Instrucoes_Tipo_Contato(Exp_Comp2) = 1 Then
                                     Inst = Exp_Comp2.Instrucoes.Item(1)
                                     If Inst.Negado Then
-                                        Exp_Comp1.NovaInst("ANI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst("ANI", Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     Else
-                                        Exp_Comp1.NovaInst("AND", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst("AND", Inst.Operandos, False, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     End If
                                     For inst_cont = 2 To (Exp_Comp2.Instrucoes.Count)
                                         Inst = Exp_Comp2.Instrucoes.Item(inst_cont)
-                                        Exp_Comp1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                        Exp_Comp1.NovaInst(Inst.Intrucao, Inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                                     Next
                                 Else
                                     Exp_Comp1.NovasInstrucoes(Exp_Comp2.Instrucoes, "ANB")
@@ -478,7 +479,7 @@ Public Module modConversor
         Dim inst As clsInstrucao
         Dim Pronto As Boolean
         For Each Exp In Contatos
-            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bobina Then
+            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Saida Then
                 If No = Exp.No1 Then
                     inst = Exp.Instrucoes.Item(1)
                     Expressao.Instrucoes.Add(inst)
@@ -498,7 +499,7 @@ Public Module modConversor
         Dim inst As clsInstrucao
         Dim Pronto As Boolean
         For Each Exp In Contatos
-            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Bloco Then
+            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Bloco Then
                 If No = Exp.No1 Then
                     inst = Exp.Instrucoes.Item(1)
                     Expressao.Instrucoes.Add(inst)
@@ -609,7 +610,7 @@ Public Module modConversor
                             End If
                             For x = 2 To Exp.Instrucoes.Count
                                 inst = Exp.Instrucoes.Item(x)
-                                Exp.NovaInst(inst.Intrucao, inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato)
+                                Exp.NovaInst(inst.Intrucao, inst.Operandos, True, CLP.modEnum.enuClasse_do_simbolo.Contato)
                             Next
                         End If
 
@@ -634,10 +635,10 @@ Public Module modConversor
                 For Each inst In Exp.Instrucoes
                     If Inicio Then
                         If Numero_De_Instrucoes_Tipo_Contato(Exp) = 1 Then
-                            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato And inst.Negado = True Then
+                            If Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato And inst.Negado = True Then
                                 inst.Intrucao = "ANI"
                                 inst.Classe = clsInstrucao.enuClasse_do_simbolo.Contato
-                            ElseIf Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Ladder_Contato Then
+                            ElseIf Exp.Classe = CLP.modEnum.enuClasse_do_simbolo.Contato Then
                                 inst.Intrucao = "AND"
                                 inst.Classe = clsInstrucao.enuClasse_do_simbolo.Contato
                             End If
@@ -683,17 +684,17 @@ Public Module modConversor
     End Function
 
     ''' <summary>
-    ''' Overwrites C:\&lt;NomeArq&gt;.txt with the grid's node pairs and the node table, spare
+    ''' Overwrites &lt;NomeArq&gt;.txt in the temporary folder with the grid's node pairs and the node table, spare
     ''' element included.
     ''' </summary>
     Public Sub Debug_Nós(ByVal NomeArq As String)
-        Dim LogFile As String = "C:\" & NomeArq & ".txt"
+        Dim LogFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), NomeArq & ".txt")
         Dim Log As String
 
         Log += vbCrLf & "SIMBOLOS:" & vbCrLf
         For y As Integer = 0 To Simbolos.GetLength(1) - 1
             For x As Integer = 0 To Simbolos.GetLength(0) - 1
-                If Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.Sem_Tipo And _
+                If Simbolos(x, y).Tipo <> CLP.modEnum.enuTipo_de_simbolo.NOP And _
                     Simbolos(x, y).Tipo <> 7 And _
                     Simbolos(x, y).Tipo <> 4 Then
                     Log += vbCrLf & "       " & "Nó1:" & Simbolos(x, y).No1.ToString & "       " & "Nó2:" & Simbolos(x, y).No2.ToString
@@ -711,8 +712,8 @@ Public Module modConversor
 
     Public Sub Debug_Exp(ByRef Exp As Collection, ByVal numero As Integer)
         ' i is still 0 when LadderToIL calls this, so each conversion overwrites
-        ' C:\DegubExpresssoes0.txt.
-        Dim LogFile As String = "C:\DegubExpresssoes" & numero & ".txt"
+        ' DegubExpresssoes0.txt in the temporary folder.
+        Dim LogFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "DegubExpresssoes" & numero & ".txt")
         Dim Log As String
         Dim Op As New CLP.clsOperando
         Dim Expressao As clsExpressao
@@ -751,12 +752,12 @@ Public Module modConversor
                 Else
                     For Each Op In Inst.Operandos
                         EnderecoVar(Variaveis, Op)
-                        ' Literals print their value, WORD variables their text from table column
+                        ' Literals print their value, Texto variables their text from table column
                         ' 3, and everything else its address.
-                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.DINT Then
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante Then
                             IL_String += " " & Op.Valor.ToString()
-                        ElseIf Op.Tipo = CLP.modEnum.enuTipos_De_Dados.WORD Then
-                            IL_String += " " & Op.ValorTexto.ToString()
+                        ElseIf Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Texto Then
+                            IL_String += " " & Op.ValorTexto
                         Else
                             IL_String += " " & Op.Endereco.ToString()
                         End If
@@ -767,6 +768,71 @@ Public Module modConversor
         Next
         Return IL_String
     End Function
+
+    ''' <summary>
+    ''' Turns the expressions of one routine into byte frames, one Collection per expression, in
+    ''' the order of IL (ROT, rungs, END). Each instruction gives its opcode (Numero_Instrucao) and
+    ''' then its operands. ROT, CAL and END take six values: the negated opcode as a marker, the
+    ''' routine id and four address slots that EderecaRotinas fills. Any other operand gives its type
+    ''' (enuTipos_De_Dados) and four big-endian bytes, the absolute address of a variable or the
+    ''' value of a literal; a Texto variable then adds the length of its text and the text
+    ''' (Latin-1, at most 255 characters). Unknown names and "?" keep what the operand holds, so an
+    ''' invalid program still gives values from 0 to 255.
+    ''' </summary>
+    Public Function Frame_IL(ByRef IL As Collection, ByRef Variaveis As System.Array, Subrotinas As System.Array) As Collection
+        Dim Frames As New Collection
+        Dim Expressao As clsExpressao
+        Dim Op As CLP.clsOperando
+        Dim Inst As clsInstrucao
+
+        For Each Expressao In IL
+            Dim Frame As New Collection
+            For Each Inst In Expressao.Instrucoes
+                If Inst.Intrucao = "ROT" Or Inst.Intrucao = "CAL" Or Inst.Intrucao = "END" Then
+                    Dim Id As Byte = 0
+                    If Inst.Operandos.Count > 0 Then
+                        Op = Inst.Operandos.Item(1)
+                        EnderecoRot(Subrotinas, Op)
+                        If IsNumeric(Op.Endereco) AndAlso CDbl(Op.Endereco) >= 0 AndAlso CDbl(Op.Endereco) <= 255 Then Id = CByte(Op.Endereco)
+                    End If
+                    Frame.Add(-CInt(Numero_Instrucao(Inst.Intrucao)))
+                    Frame.Add(Id)
+                    AdicionaBytes(Frame, 0)
+                Else
+                    Frame.Add(Numero_Instrucao(Inst.Intrucao))
+                    For Each Op In Inst.Operandos
+                        EnderecoVar(Variaveis, Op)
+                        Dim Valor As Integer = Op.EnderecoAbsoluto
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante AndAlso IsNumeric(Op.Valor) Then
+                            Valor = CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, Fix(CDbl(Op.Valor)))))
+                        End If
+                        Frame.Add(CByte(Op.Tipo And &HFF))
+                        AdicionaBytes(Frame, Valor)
+                        If Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Texto Then
+                            Dim Texto As String = Op.ValorTexto & ""
+                            If Texto.Length > 255 Then Texto = Texto.Substring(0, 255)
+                            Frame.Add(CByte(Texto.Length))
+                            For Each B As Byte In System.Text.Encoding.GetEncoding(28591).GetBytes(Texto)
+                                Frame.Add(B)
+                            Next
+                        End If
+                    Next
+                End If
+            Next
+            Frames.Add(Frame)
+        Next
+        Return Frames
+    End Function
+
+    ''' <summary>
+    ''' Appends Valor as four big-endian bytes, two's complement for negative values.
+    ''' </summary>
+    Private Sub AdicionaBytes(ByRef Frame As Collection, ByVal Valor As Integer)
+        Frame.Add(CByte((Valor >> 24) And &HFF))
+        Frame.Add(CByte((Valor >> 16) And &HFF))
+        Frame.Add(CByte((Valor >> 8) And &HFF))
+        Frame.Add(CByte(Valor And &HFF))
+    End Sub
 
     ''' <summary>
     ''' Patches routine addresses into the frames. A value of -129 marks a routine start and is
@@ -858,10 +924,10 @@ Public Module modConversor
     ''' left as it was.
     ''' </summary>
     Private Sub EnderecoVar(ByRef Variaveis As System.Array, ByRef Op As CLP.clsOperando)
-        ' A numeric operand is a literal, typed DINT with address 0. "?" marks an unset operand
+        ' A numeric operand is a literal, typed Constante with address 0. "?" marks an unset operand
         ' and is left untouched.
         If IsNumeric(Op.Valor) Then
-            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.DINT
+            Op.Tipo = CLP.modEnum.enuTipos_De_Dados.Constante
             Op.Endereco = 0
             Op.EnderecoAbsoluto = 0
             Exit Sub
@@ -870,7 +936,7 @@ Public Module modConversor
         End If
         For i As Integer = 0 To UBound(Variaveis, 2)
             If Variaveis(0, i) = Op.Valor Then
-                If Variaveis(2, i) = CLP.modEnum.enuTipos_De_Dados.WORD Then
+                If Variaveis(2, i) = CLP.modEnum.enuTipos_De_Dados.Texto Then
                     Op.ValorTexto = Variaveis(3, i)
                 Else
                     Op.Endereco = Variaveis(1, i)

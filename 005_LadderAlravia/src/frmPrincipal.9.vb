@@ -344,15 +344,7 @@ Partial Public Class frmPrincipal
         Process.Start(Application.StartupPath & "\Manual Controlador Programável Conn-FLEX.pdf")
     End Sub
 
-    Private Sub ManualControladorConnFLEXToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Process.Start(Application.StartupPath & "\Manual Controlador Programável Conn-FLEX.pdf")
-    End Sub
-
     Private Sub ManualIHMToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ManualIHMToolStripMenuItem.Click
-        Process.Start(Application.StartupPath & "\Manual Interface Homem Máquina IHM Easy View.pdf")
-    End Sub
-
-    Private Sub ManualIHMEasyViewToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Process.Start(Application.StartupPath & "\Manual Interface Homem Máquina IHM Easy View.pdf")
     End Sub
 
@@ -389,21 +381,21 @@ Partial Public Class frmPrincipal
 
 
     Private Sub MOVEXToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles MOVEXToolStripMenuItem5.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoMoveX, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.MOVX, CLP.modEnum.enuClasse_do_simbolo.Bloco)
     End Sub
 
     Private Sub BlocoBITToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles BlocoBITToolStripMenuItem5.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoBit, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BIT, CLP.modEnum.enuClasse_do_simbolo.Bloco)
 
     End Sub
 
     Private Sub tsbMoveX_Click(sender As Object, e As EventArgs) Handles tsbMoveX.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoMoveX, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.MOVX, CLP.modEnum.enuClasse_do_simbolo.Bloco)
 
     End Sub
 
     Private Sub tsbBit_Click(sender As Object, e As EventArgs) Handles tsbBit.Click
-        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BlocoBit, CLP.modEnum.enuClasse_do_simbolo.Bloco_logico)
+        Grid.Novo_Simbolo(CLP.modEnum.enuTipo_de_simbolo.BIT, CLP.modEnum.enuClasse_do_simbolo.Bloco)
     End Sub
 
 
@@ -631,7 +623,6 @@ Partial Public Class frmPrincipal
         ChangeStatus(Erro)
     End Sub
 
-    Private Delegate Sub ChangeButtonDelegate(ByVal Item As ToolStripButton)
     Private Sub ChangeButton(ByVal Item As ToolStripButton)
         If ToolStrip2.InvokeRequired Then
             ' The error events may arrive off the UI thread. The call is re-invoked on the form's
