@@ -26,8 +26,7 @@ Partial Public Class frmPrincipal
 
         Registro()
         NovoProjeto(False)
-        ' Must run before the tooltip below, which reads StrPortas. StrPortas is appended to, so
-        ' calling this twice would list the ports twice.
+        ' Must run before the tooltip below, which reads StrPortas.
         CarregaPortas()
 
         PropertyGrid.Enabled = False
@@ -70,6 +69,7 @@ Partial Public Class frmPrincipal
         Dim MPorta As New Collection
 
         MPorta = ListarPortas()
+        StrPortas = ""
 
         If MPorta.Count > 0 Then
             For Each Porta In MPorta
