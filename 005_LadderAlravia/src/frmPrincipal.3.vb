@@ -321,6 +321,7 @@ Partial Public Class frmPrincipal
     ' Clique do botão para abrir menu de adição de subrotinas
     Private Sub TreeView1_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseClick
 
+        TreeView1.SelectedNode = e.Node
         If Not IsNothing(TreeView1.SelectedNode) Then
 
             ' Para adicionar subrotinas no nivel 1
@@ -469,7 +470,7 @@ Partial Public Class frmPrincipal
         NomeSub = FormAddSub.NomeRotina("Renomar subrotina ", TreeView1.SelectedNode.Text)
 
         'Renomeia a Sub existente (Nome da Sub sem espaço em branco)
-        RenomeiaSub(NomeSub)
+        RenomeiaSub(NomeSub.Replace(" ", ""))
 
     End Sub
 

@@ -588,11 +588,8 @@ Partial Public Class frmPrincipal
             Next
         Next
 
-        ' A failed save clears the project location and name, so the project is no longer tied to
-        ' a file.
+        ' A failed or cancelled save keeps the project's name and location.
         If modSalvar.SalvarProjeto(Config, Calcs, CLP.modVariaveis.Variaveis, Projeto, SalvarComo) = False Then
-            Projeto.Local = ""
-            Projeto.Nome = ""
             Return False
         End If
         Return True

@@ -78,6 +78,12 @@ Partial Public Class frmPrincipal
             End If
             formStatus.Fechar()
         End If
+        ' The callers cleared Grid and finalized the ladders; when nothing was loaded the open
+        ' project stays in use.
+        If IsNothing(Grid) AndAlso tabPrograma.TabPages.Count > 0 Then
+            Grid = tabPrograma.SelectedTab.Controls(0)
+            Grid.Selecionar()
+        End If
     End Sub
 
     Private Sub ArquivoDeConfiguraçãoToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ArquivoDeConfiguraçãoToolStripMenuItem2.Click
@@ -86,8 +92,12 @@ Partial Public Class frmPrincipal
             OpenFileDialog1.Filter = "Arquivo de configuração|*.cfg"
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 AbreConfiguracao(Config, OpenFileDialog1.FileName)
+                AtualizaModulosTreeView()
+                ContabilizaIO()
+                Carrega_List_Tipos_de_Memoria(lstTiposDeTag, Config)
                 trvConfig.ExpandAll()
                 trvConfig.SelectedNode = trvConfig.Nodes(0)
+                SelecionaObjetoPropertyGrid(trvConfig.SelectedNode.Text, trvConfig.SelectedNode.Tag)
 
             End If
         End If
@@ -116,6 +126,8 @@ Partial Public Class frmPrincipal
                     ' shorter than 7 characters throw here.
                     TreeView1.Nodes(0).Nodes(0).Nodes.Add(OpenFileDialog1.SafeFileName.Substring(3, OpenFileDialog1.SafeFileName.Length - 7))
                     TreeView1.ExpandAll()
+                    Dim Nova As Ladder.Ladder = tabPrograma.TabPages(tabPrograma.TabPages.Count - 1).Controls(0)
+                    AddHandler Nova.ForcarVariavel, AddressOf ForcarVar
                 End If
                 ' If no tab is left, Grid is set to Nothing. Callers that use Grid directly then
                 ' fail.
@@ -145,8 +157,8 @@ Partial Public Class frmPrincipal
             Exit Sub
         End If
 
-        ' Grid is cleared and every ladder is finalized before another project is opened, even if
-        ' the user then cancels the file dialog.
+        ' Grid is cleared and every ladder is finalized before another project is opened;
+        ' AbrirProjeto takes them back if the user cancels the file dialog.
         Grid = Nothing
 
         For Each ltb As TabPage In tabPrograma.TabPages
@@ -177,6 +189,8 @@ Partial Public Class frmPrincipal
                     Projeto.Rotinas.Add(OpenFileDialog1.SafeFileName.Substring(0, OpenFileDialog1.SafeFileName.Length - 4), "key" & OpenFileDialog1.SafeFileName.Substring(0, OpenFileDialog1.SafeFileName.Length - 4))
                     TreeView1.Nodes(0).Nodes(0).Nodes.Add(OpenFileDialog1.SafeFileName.Substring(3, OpenFileDialog1.SafeFileName.Length - 7))
                     TreeView1.ExpandAll()
+                    Dim Nova As Ladder.Ladder = tabPrograma.TabPages(tabPrograma.TabPages.Count - 1).Controls(0)
+                    AddHandler Nova.ForcarVariavel, AddressOf ForcarVar
                 End If
                 If tabPrograma.TabPages.Count > 0 Then
                     Grid = tabPrograma.TabPages(0).Controls(0)
@@ -186,7 +200,7 @@ Partial Public Class frmPrincipal
 
                 ListaSubrotinas()
                 modVariaveis.CriaVarRotinas(Subrotinas)
-
+                cmbCopiar.SelectedIndex = 0
             End If
 
         End If

@@ -436,102 +436,108 @@ Module modForm
     End Function
 
     ''' <summary>
-    ''' Appends one more memory of the given type and shows it as a new grid row. The row count is
-    ''' passed as the next index and the CPU limit as the cap. On success the new row is read from
+    ''' Appends one more memory of the given type and shows it as a new grid row. The address after
+    ''' the highest one of that type (the grid hides trailing unnamed ones) is passed as the next
+    ''' index and the CPU limit as the cap. On success the new row is read from
     ''' the last item of Variaveis, so each Cria_ function must add its variable at the end. Types
     ''' without a case, such as the system bits and bytes, add nothing. CPU is late bound, so each
     ''' member name must exist on the object passed.
     ''' </summary>
     Public Sub ExibirNovaLinha(ByRef Data As DataGridView, Tipo As enuTipos_De_Dados, CPU As Object)
 
+        Dim Indice As Integer
+        For Each var As clsVariavel In Variaveis
+            If var.Tipo = Tipo AndAlso var.EnderecoAbsoluto >= Indice Then Indice = var.EnderecoAbsoluto + 1
+        Next
+
         Select Case Tipo
 
             Case enuTipos_De_Dados.Acumulador_Contador
 
-                If Cria_Memorias_Acumulador_Contador(Data.Rows.Count, CPU.Acumulador_contador) Then
+                If Cria_Memorias_Acumulador_Contador(Indice, CPU.Acumulador_contador) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Acumulador_timers
 
-                If Cria_Memorias_Acumulador_Timers(Data.Rows.Count, CPU.Acumulador_timers) Then
+                If Cria_Memorias_Acumulador_Timers(Indice, CPU.Acumulador_timers) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Entradas_Analogicas
 
-                If Cria_Memorias_Entrada_Analogica(Data.Rows.Count, CPU.Entradas_Analogicas) Then
+                If Cria_Memorias_Entrada_Analogica(Indice, CPU.Entradas_Analogicas) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Entradas_Digitais
 
-                If Cria_Entradas_Digitais(Data.Rows.Count, CPU.Entradas_Digitais) Then
+                If Cria_Entradas_Digitais(Indice, CPU.Entradas_Digitais) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_16_bits
 
-                If Cria_Memorias_16bits(Data.Rows.Count, CPU.Memorias_16_bits) Then
+                If Cria_Memorias_16bits(Indice, CPU.Memorias_16_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_32_bits_unsigned
 
-                If Cria_Memorias_32bits_Unsigned(Data.Rows.Count, CPU.Memorias_32_bits_unsigned) Then
+                If Cria_Memorias_32bits_Unsigned(Indice, CPU.Memorias_32_bits_unsigned) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_8_bits
 
-                If Cria_Memorias_8bits(Data.Rows.Count, CPU.Memorias_8_bits) Then
+                If Cria_Memorias_8bits(Indice, CPU.Memorias_8_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_8_bits_retentivos
 
-                If Cria_Memorias_8bits_Retentivos(Data.Rows.Count, CPU.Memorias_8_bits_retentivos) Then
+                If Cria_Memorias_8bits_Retentivos(Indice, CPU.Memorias_8_bits_retentivos) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_bits
 
-                If Cria_Memorias_Bits(Data.Rows.Count, CPU.Memorias_bits) Then
+                If Cria_Memorias_Bits(Indice, CPU.Memorias_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_bits_retentivos
 
-                If Cria_Memorias_Bits_Retentivos(Data.Rows.Count, CPU.Memorias_bits_retentivos) Then
+                If Cria_Memorias_Bits_Retentivos(Indice, CPU.Memorias_bits_retentivos) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_retentivas_16_bits
 
-                If Cria_Memorias_16bits_Retentivos(Data.Rows.Count, CPU.Memorias_retentivas_16_bits) Then
+                If Cria_Memorias_16bits_Retentivos(Indice, CPU.Memorias_retentivas_16_bits) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Memorias_retentivas_32_bits_unsigned
 
-                If Cria_Memorias_32bits_Unsigned_Retentiva(Data.Rows.Count, CPU.Memorias_retentivas_32_bits_unsigned) Then
+                If Cria_Memorias_32bits_Unsigned_Retentiva(Indice, CPU.Memorias_retentivas_32_bits_unsigned) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Saidas_Analogicas
 
-                If Cria_Memorias_Saida_Analogica(Data.Rows.Count, CPU.Saidas_Analogicas) Then
+                If Cria_Memorias_Saida_Analogica(Indice, CPU.Saidas_Analogicas) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Saidas_Digitais
 
-                If Cria_Saidas_Digitais(Data.Rows.Count, CPU.Saidas_Digitais) Then
+                If Cria_Saidas_Digitais(Indice, CPU.Saidas_Digitais) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
 
             Case enuTipos_De_Dados.Texto
-                If Cria_Blocos_de_Texto(Data.Rows.Count, CPU.Blocos_de_texto) Then
+                If Cria_Blocos_de_Texto(Indice, CPU.Blocos_de_texto) Then
                     Data.Rows.Add(Variaveis.Item(Variaveis.Count).Endereco, Variaveis.Item(Variaveis.Count).Nome, Variaveis.Item(Variaveis.Count).Comentario)
                 End If
         End Select

@@ -328,8 +328,8 @@ Trata:
                             If x.Name.ToUpper = "TABMAIN" Then
                                 Dim ldlA As Ladder.Ladder
                                 For Each ldlA In x.Controls
-                                    ldlA.Simbolos = Lista(1)
-                                    ldlA.Grupos = Lista(2)
+                                    ldlA.AbrirDiagramaSalvo(Lista(1), Lista(2))
+                                    ldlA.Refresh()
                                     Exit For
                                 Next
 
