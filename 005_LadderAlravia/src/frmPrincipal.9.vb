@@ -13,6 +13,10 @@ Partial Public Class frmPrincipal
             lstTiposDeTag.Items(15).Selected = True
             dtgTAgs.CurrentCell = dtgTAgs.Rows(1).Cells(1)
 
+            ' The Projeto tab is shown first: Mono throws when the program tabs are removed while
+            ' one of their ladders has the focus.
+            tabPrincipal.SelectedTab = tabProjeto
+
             ' The status form is shown and DoEvents lets it paint before the blocking load begins.
             ' It is closed at the end whether or not the load succeeds.
             Dim formStatus As New frmStatusSalvarProj
@@ -67,7 +71,6 @@ Partial Public Class frmPrincipal
                 txtLocal.Text = Projeto.Local
                 ' This needs cmbCopiar to hold at least one item.
                 cmbCopiar.SelectedIndex = 0
-                tabPrincipal.SelectedTab = tabProjeto
                 trvConfig.ExpandAll()
                 ' Selecting the last node and then node 0 makes the selection change, so node 0's
                 ' selection handling runs even if node 0 was already selected before the load.
@@ -246,7 +249,8 @@ Partial Public Class frmPrincipal
         Subrotinas = New String(1, 0) {}
 
         ' The tabs are cleared before CriaMain so that the main routine's tab is the only one when
-        ' ListaSubrotinas and CriaVarRotinas run.
+        ' ListaSubrotinas and CriaVarRotinas run; the Projeto tab is shown first (see AbrirProjeto).
+        tabPrincipal.SelectedTab = tabProjeto
         tabPrograma.TabPages.Clear()
 
         CriaMain()
@@ -268,8 +272,6 @@ Partial Public Class frmPrincipal
 
         txtNome.Text = "Sem Nome"
         txtLocal.Text = "Sem Local"
-
-        tabPrincipal.SelectedTab = tabProjeto
 
         btnAddSub.Enabled = False
         btnRemoveSub.Enabled = False

@@ -86,6 +86,7 @@ Public Class ProjetoTests
 
         Janela = AbrirJanelaPrincipal()
         Try
+            Janela.tabPrincipal.SelectedTab = Janela.tabLadder
             Responder("No")
             Arquivo(Janela, IO.Path.Combine(Pasta, "Teste", "Teste.prj"))
             Janela.tsbAbrir.PerformClick()
