@@ -201,6 +201,15 @@ Public Class Ladder
     End Sub
 
     ''' <summary>
+    ''' Letters and digits typed on the grid belong to Panel1_KeyPress, not to the form's mnemonics:
+    ''' Mono's tool strips answer their mnemonics (Copy, Save...) without Alt, so "c" would copy.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogChar(ByVal charCode As Char) As Boolean
+        If Panel1.Focused And (Char.IsLetter(charCode) Or Char.IsNumber(charCode)) Then Return False
+        Return MyBase.ProcessDialogChar(charCode)
+    End Function
+
+    ''' <summary>
     ''' The key state modKeyState.GetKeyState answers from for the scanner: a key is down from its
     ''' KeyDown to its KeyUp, and every key is up once the panel loses the focus (its KeyUp then
     ''' goes elsewhere). Arrow keys are input keys here, so they reach KeyDown.
@@ -212,6 +221,14 @@ Public Class Ladder
     Private Sub Panel1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Panel1.KeyDown
         TeclasPressionadas(e.KeyValue And 255) = True
         TeclasNaoLidas(e.KeyValue And 255) = True
+    End Sub
+
+    ''' <summary>
+    ''' The comment box has no Esc handler of its own: Esc there ends the edit through the scanner
+    ''' (Timer1_Tick case 27), so the key state it reads must see that key too.
+    ''' </summary>
+    Private Sub txtComent_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtComent.KeyDown
+        If e.KeyCode = Keys.Escape Then TeclasNaoLidas(27) = True
     End Sub
 
     Private Sub Panel1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Panel1.KeyUp
@@ -455,6 +472,10 @@ Public Class Ladder
     ''' </summary>
     Private Sub cmbContatos_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbContatos.DropDownClosed
         If cmbContatos.SelectedIndex >= 0 And cmbContatos.Visible Then
+            cmbContatos.Visible = False
+            ' Restarts the scanner that was stopped when the list opened, before the insert so
+            ' that the new symbol's operand box keeps the focus.
+            Call Selecionar()
             ' Cases follow the item order NA, NF, OUT, LINHA. Reordering the items means changing
             ' these cases.
             Select Case cmbContatos.SelectedIndex
@@ -469,10 +490,6 @@ Public Class Ladder
                 Case Else
                     Em_Edicao = False
             End Select
-            cmbContatos.Visible = False
-            ' Restarts the scanner that was stopped when the list opened.
-            Call Selecionar()
-            Panel1.Focus()
         End If
     End Sub
 
@@ -501,7 +518,8 @@ Public Class Ladder
             cmbContatos.Visible = False
             Panel1.Focus()
             Em_Edicao = False
-            Panel1.Focus()
+            ' Esc leaves the list without a choice; the scanner it stopped starts again.
+            Call Selecionar()
         End If
 
     End Sub
@@ -509,6 +527,8 @@ Public Class Ladder
 
     Private Sub cmbBlocos_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBlocos.DropDownClosed
         If cmbBlocos.SelectedIndex >= 0 And cmbBlocos.Visible Then
+            cmbBlocos.Visible = False
+            Call Selecionar()
             ' Blocks are matched by text, not index, because the list contains separator entries.
             ' Picking a separator reaches Case Else and leaves edit mode. BIT and MOVX are
             ' reachable only from the context menu.
@@ -556,9 +576,6 @@ Public Class Ladder
                 Case Else
                     Em_Edicao = False
             End Select
-            cmbBlocos.Visible = False
-            Call Selecionar()
-            Panel1.Focus()
         End If
     End Sub
 
@@ -635,7 +652,7 @@ Public Class Ladder
         ElseIf e.KeyCode = Keys.Escape Then
             cmbBlocos.Visible = False
             Em_Edicao = False
-            Panel1.Focus()
+            Call Selecionar()
         End If
 
     End Sub
@@ -965,18 +982,20 @@ Public Class Ladder
     End Sub
 
     ''' <summary>
-    ''' Any open drop-down list is closed with no choice. A pending edit is committed on the old
-    ''' cell (index 0) before the old cell is redrawn. The screen is always scrolled to the
-    ''' selection, even when the cell is unchanged.
+    ''' Any open drop-down list is closed with no choice, and the scanner it stopped starts again.
+    ''' A pending edit is committed on the old cell (index 0) before the old cell is redrawn. The
+    ''' screen is always scrolled to the selection, even when the cell is unchanged.
     ''' </summary>
     Public Sub Seleciona_Simbolo(ByVal Coluna_ As Short, ByVal Linha_ As Short)
         If cmbBlocos.Visible Then
             cmbBlocos.SelectedIndex = -1
             cmbBlocos.Visible = False
+            Call Selecionar()
         End If
         If cmbContatos.Visible Then
             cmbContatos.SelectedIndex = -1
             cmbContatos.Visible = False
+            Call Selecionar()
         End If
         If Coluna_ <> Coluna Or Linha_ <> Linha Then
 
@@ -1257,6 +1276,8 @@ Public Class Ladder
                     If Em_Edicao Then
                         Em_Edicao = False
                         Call Propriedade_Editada(Coluna, Linha, 0, Me)
+                        ' The hidden box gave up the focus; the keys are read on the panel.
+                        Panel1.Focus()
                     End If
                 Case 189 '-
                     ' Key 189 ("-") draws a link only on an empty cell.
