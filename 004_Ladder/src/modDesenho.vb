@@ -3122,19 +3122,19 @@ Module modDesenho
         Gp.DrawRectangle(Pens.LightBlue, caixa)
 
 
-        ' The comment text always comes from the symbol in column 0 of the row. Caixas(9)'s text
-        ' is replaced, so any content it held before is lost.
-        Grid.Caixas(9).text = Grid.Simbolos(0, Linha_).Valor
+        ' The comment text always comes from the symbol in column 0 of the row. It is split into
+        ' lines here, not through Caixas(9), which holds the text being typed while the row is
+        ' edited and must not be overwritten by a repaint.
+        Dim Linhas_() As String = Split(Replace(Grid.Simbolos(0, Linha_).Valor, vbCrLf, vbLf), vbLf)
 
         Dim a As String
         Dim Tamanho As SizeF
         Dim i As Short
 
-        ' The text is read back one line at a time through Caixas(9).Lines. The loop visits every
-        ' line, but the test below draws only the first two.
-        For i = 0 To CShort(Grid.Caixas(9).Lines.GetLength(0) - 1)
+        ' The loop visits every line, but the test below draws only the first two.
+        For i = 0 To CShort(Linhas_.GetLength(0) - 1)
             If i < 2 Then
-                a = Grid.Caixas(9).Lines(i).ToString
+                a = Linhas_(i)
                 Tamanho = Gp.MeasureString(a.ToString, Grid.FonteMedia)
                 ' Line i is drawn at (i + 0.4) line heights below the cell top. With a 12 px line
                 ' height that is 4.8 and 16.8 px down.
