@@ -1603,7 +1603,7 @@ Module modCriaSimbolos
 #End Region
 
     ''' <summary>
-    ''' Deletion depends on Classe. Any other Classe, including NOP, is left alone.
+    ''' Deletion depends on Classe. On an empty cell (class NOP) it removes the cell's vertical link.
     ''' </summary>
     Public Sub Excluir_Simbolo(ByVal Coluna_ As Integer, ByVal Linha_ As Integer, ByRef Grid As Ladder)
         Select Case Grid.Simbolos(Coluna_, Linha_).Classe
@@ -1618,7 +1618,7 @@ Module modCriaSimbolos
                     Case 3
                         ApagaBloco_TresLinhas(Coluna_, Linha_, Grid)
                 End Select
-            Case CLP.enuClasse_do_simbolo.Contato, CLP.enuClasse_do_simbolo.Saida
+            Case CLP.enuClasse_do_simbolo.Contato, CLP.enuClasse_do_simbolo.Saida, CLP.enuClasse_do_simbolo.NOP
                 Select Case Grid.Simbolos(Coluna_, Linha_).Tipo
                         ' Se for um bloco NOP
                     Case CLP.enuTipo_de_simbolo.NOP
