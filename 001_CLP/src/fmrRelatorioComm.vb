@@ -15,7 +15,7 @@ Public Class fmrRelatorioComm
 			Me.Show()
 		End If
 		If (Texto <> "") Then
-			TextBox1.AppendText(vbCr & vbCr & Date.Now.ToLongTimeString & " " & Texto & " ")
+			TextBox1.AppendText(vbCrLf & vbCrLf & Date.Now.ToLongTimeString & " " & Texto & " ")
 			TextBox1.Refresh()
 			Me.Refresh()
 		End If
@@ -25,7 +25,7 @@ Public Class fmrRelatorioComm
 	End Sub
 
 	Public Sub NovaLinha(ByVal Texto As String)
-		TextBox1.AppendText(vbCr & vbCr & Date.Now.ToLongTimeString & " " & Texto & " ")
+		TextBox1.AppendText(vbCrLf & vbCrLf & Date.Now.ToLongTimeString & " " & Texto & " ")
 		TextBox1.Refresh()
 		Me.Refresh()
 		Application.DoEvents()
