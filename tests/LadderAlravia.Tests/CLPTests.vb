@@ -134,15 +134,19 @@ Public Class CLPTests
         Dim Livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         Livre.Start()
         Dim Janela = Abrir(CType(Livre.LocalEndpoint, Net.IPEndPoint).Port)
-        Dim T As New Threading.Thread(Sub()
-                                         Dim C = Livre.AcceptTcpClient()
-                                         C.Client.LingerState = New Net.Sockets.LingerOption(True, 0)
-                                         C.Close()
-                                     End Sub)
-        T.Start()
+        ' The PLC answers the model read, then resets the connection before the stop command.
+        Livre.AcceptTcpClientAsync().ContinueWith(Sub(A)
+                                                      Dim Quadro(7) As Byte
+                                                      A.Result.GetStream().Read(Quadro, 0, 8)
+                                                      Quadro(5) = enuTipoCPU.ConnFLEX
+                                                      A.Result.GetStream().Write(Quadro, 0, 8)
+                                                      Threading.Thread.Sleep(100)
+                                                      A.Result.Client.LingerState = New Net.Sockets.LingerOption(True, 0)
+                                                      A.Result.Close()
+                                                  End Sub)
         Try
             Responder("OK")
-            Janela.tsbRun.PerformClick()
+            Janela.tsbEnviar.PerformClick()
             Assert.Equal({"Erro de conexão"}, Titulos())
         Finally
             Fechar(Janela)
