@@ -434,7 +434,7 @@ Partial Public Class frmPrincipal
         For Each Setar In var
             ' Only named addresses that exist in Variaveis are passed on; numeric addresses are
             ' skipped.
-            If Not IsNumeric(Setar.Endereco) AndAlso Not IsNothing(Variaveis.Item(Setar.Endereco)) Then
+            If Not IsNumeric(Setar.Endereco) AndAlso Variaveis.Contains(Setar.Endereco) Then
                 VarSR.Add(Variaveis.Item(Setar.Endereco))
             End If
         Next
