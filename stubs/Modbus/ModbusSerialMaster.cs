@@ -110,8 +110,15 @@ namespace Modbus.Device
         /// Sends address, function, two 16-bit words and the CRC; returns the whole reply frame,
         /// whose data part (after address and function) is dataLength bytes long.
         /// For reads the first data byte is the byte count, for writes the reply echoes the request.
+        /// One request at a time per master, so threads sharing it do not mix their frames.
         /// </summary>
         private byte[] Request(byte slaveAddress, byte function, ushort word1, ushort word2, int dataLength)
+        {
+            lock (transport)
+                return Exchange(slaveAddress, function, word1, word2, dataLength);
+        }
+
+        private byte[] Exchange(byte slaveAddress, byte function, ushort word1, ushort word2, int dataLength)
         {
             byte[] frame = new byte[8];
             frame[0] = slaveAddress;
