@@ -19,7 +19,7 @@ Public Class frmGrafico
         For i As Short = 0 To 28
             ComboBox1.Items.Add(System.Enum.Parse(GetType(DataVisualization.Charting.SeriesChartType), CStr(CInt(i))).ToString)
         Next
-        ComboBox1.SelectedIndex = 5 'coloco linha como default
+        ComboBox1.SelectedIndex = 3 'coloco linha como default
     End Sub
 
     Sub Carrega_Variaveis()
@@ -67,7 +67,7 @@ Public Class frmGrafico
 
     Private Sub AtualizaGrafico()
         'este procedimento atualiza o gráfico a medida que novos pontos forem acrescentado, basta, chamar este procedimento, por isso está sendo chamado por uma rotina que contola o timer
-        Dim indice_coluna As Integer = 0
+        Dim indice_coluna As Integer = 1 'coluna 0 é a data/hora
         Dim tempo As Date
         Dim indice_cabecalho As Integer = 0
         For Each var As CLP.clsVariavel In CabecalhoHistorico
@@ -174,17 +174,21 @@ Public Class frmGrafico
                 Next
                 ' Drops the trailing ";" before the line break.
                 conteudo = conteudo.Substring(0, conteudo.Length - 1) & Environment.NewLine.ToString()
-                indice_var = 0
-                indice_tmp = 0
                 For i As Integer = CInt(Amostras - 1) To 0 Step -1
                     If Historico(0, i) <> " " Then
                         tempo = CDate(Historico(0, i))
                         ' Uses the current culture's full date and time, unlike the chart's
                         ' HH:mm:ss labels.
                         conteudo &= tempo.ToString & ";"
-                        For Each indice In lstVariaveis.CheckedIndices
-                            indice_var = CInt(indice)
-                            conteudo &= Historico(indice_var + 1, i) & ";"
+                        'mesmas colunas de AtualizaGrafico: a variável k do cabeçalho está na coluna k + 1
+                        indice_var = 1
+                        indice_tmp = 0
+                        For Each var As CLP.clsVariavel In CabecalhoHistorico
+                            If var.Grafico Then
+                                If lstVariaveis.Items(indice_tmp).Checked Then conteudo &= Historico(indice_var, i) & ";"
+                                indice_tmp += 1
+                            End If
+                            indice_var += 1
                         Next
                         conteudo = conteudo.Substring(0, conteudo.Length - 1) & Environment.NewLine.ToString()
                     End If
