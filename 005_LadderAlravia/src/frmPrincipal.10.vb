@@ -28,7 +28,7 @@ Partial Public Class frmPrincipal
     Private Sub tsbHistorico_Click(sender As Object, e As EventArgs) Handles tsbHistorico.Click
         Me.Cursor = Cursors.Default
         ' The two branches must stay mirror images: every control disabled here is re-enabled in
-        ' the other branch.
+        ' the other branch, except the variable monitor, which only the program monitor feeds.
         If tsbHistorico.Checked = True Then
             tsbMonitorarPrograma.Enabled = False
             mnuConf.Enabled = False
@@ -117,7 +117,7 @@ Partial Public Class frmPrincipal
             VisualizarGraficoToolStripMenuItem.Enabled = False
             tsbLerModelo.Enabled = True
             tsbConfigurarMonitoramento.Enabled = True
-            tsbMonitorarVariaveis.Enabled = True
+            tsbMonitorarVariaveis.Enabled = False
             tsbNovoGrafico.Enabled = False
             ' Appends instead of replacing, so the session's error lines stay visible after
             ' recording stops.
