@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>
 ''' [help] The Ajuda manuals and Ferramentas > Ethernet Config start the file of their name beside
 ''' the program (Application.StartupPath, here the runner's folder: the files built beside the tests
@@ -14,14 +12,21 @@ Public Class AjudaTests
         For Each N In Nomes
             IO.File.Copy(IO.Path.Combine(Origem, N), IO.Path.Combine(Application.StartupPath, N), True)
         Next
+        ' The system viewer is replaced for this test by a recorder of its arguments.
+        Dim Pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "visualizador")).FullName
+        Dim Registro = IO.Path.Combine(Pasta, "abertos")
+        IO.File.Delete(Registro)
+        IO.File.WriteAllText(IO.Path.Combine(Pasta, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & Registro & "'" & vbLf)
+        Process.Start("chmod", "+x """ & IO.Path.Combine(Pasta, "xdg-open") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Pasta & ":" & Environment.GetEnvironmentVariable("PATH"))
         Dim Janela = AbrirJanelaPrincipal()
         Try
-            ' Mono 6.8 opens no document with the system's viewer: it finds the file and refuses
-            ' it as not executable (error 5, access denied); a missing file gives 2.
-            For Each Item In {Janela.ManualToolStripMenuItem, Janela.ManualControladorCOnToolStripMenuItem, Janela.ManualControladorToolStripMenuItem, Janela.ManualControladorTriniumToolStripMenuItem, Janela.ManualIHMToolStripMenuItem}
-                Dim Erro = Record.Exception(Sub() Item.PerformClick())
-                If Erro IsNot Nothing Then Assert.Equal(5, Assert.IsType(Of Win32Exception)(Erro).NativeErrorCode)
+            Dim Manuais = {Janela.ManualToolStripMenuItem, Janela.ManualControladorCOnToolStripMenuItem, Janela.ManualControladorToolStripMenuItem, Janela.ManualControladorTriniumToolStripMenuItem, Janela.ManualIHMToolStripMenuItem}
+            For Each Item In Manuais
+                Item.PerformClick()
             Next
+            CLPSimulado.Esperar(Function() IO.File.Exists(Registro) AndAlso IO.File.ReadAllLines(Registro).Length = Manuais.Length)
+            Assert.Equal(Nomes.Where(Function(N) N.EndsWith(".pdf")).OrderBy(Function(N) N), IO.File.ReadAllLines(Registro).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(N) N))
 
             ' A managed .EXE is run by mono: the stand-in's process shows the path in its command line.
             Janela.EthernetConfigToolStripMenuItem.PerformClick()
