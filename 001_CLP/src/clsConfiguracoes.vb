@@ -644,11 +644,15 @@ Public Class clsConfiguracoes
     End Property
 
     ''' <summary>
-    ''' MemberwiseClone is shallow. The clone shares every CPU object and PC with the original, and
-    ''' its CPU_Selecionada points at the original's objects.
+    ''' A deep copy made with the BinaryFormatter that saves configurations: the clone has its own
+    ''' CPU objects, modules, interfaces and PC, and its CPU_Selecionada points at its own CPU object.
     ''' </summary>
     Public Function Clone() As clsConfiguracoes
-        Return CType(Me.MemberwiseClone(), clsConfiguracoes)
+        Dim Fluxo As New IO.MemoryStream
+        Dim Formatador As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        Formatador.Serialize(Fluxo, Me)
+        Fluxo.Position = 0
+        Return CType(Formatador.Deserialize(Fluxo), clsConfiguracoes)
     End Function
 
     ''' <summary>

@@ -215,13 +215,6 @@ Partial Public Class frmPrincipal
 
             g = Config.Clone
 
-            ' The CPU, its serial interface and the PC settings are cloned again and put into the
-            ' copy, so the snapshot holds its own instances of them rather than whatever
-            ' Config.Clone put there.
-            g.CPU_Selecionada = Config.CPU_Selecionada.clone
-            g.CPU_Selecionada.InterfaceSerial = Config.CPU_Selecionada.InterfaceSerial.clone()
-            g.PC = Config.PC.Clone
-
             ' While the configuration is being edited, the property grid is the only enabled
             ' editor.
             ToolStrip2.Enabled = False
@@ -245,6 +238,10 @@ Partial Public Class frmPrincipal
                 ' The grid still shows objects of the replaced Config, so it is pointed again at
                 ' the restored one. This needs a node selected in trvConfig.
                 SelecionaObjetoPropertyGrid(trvConfig.SelectedNode.Text, trvConfig.SelectedNode.Tag)
+                ' The tree follows the restored modules; rebuilding a module node drops the
+                ' selection, so the first node is selected again, as after opening a project.
+                AtualizaModulosTreeView()
+                trvConfig.SelectedNode = trvConfig.Nodes(0)
             Else
                 'SIM:   CRIAS VARIÁVEIS DEFAULT
                 Carrega_List_Tipos_de_Memoria(lstTiposDeTag, Config)
