@@ -389,7 +389,7 @@ Partial Public Class frmPrincipal
     Private Sub dtgDebug_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtgDebug.CellContentClick
         Dim ColecaoDeErros As New Collection
 
-        If e.RowIndex < dtgDebug.Rows.Count Then
+        If e.RowIndex >= 0 And e.RowIndex < dtgDebug.Rows.Count Then
 
             tabPrincipal.SelectTab(tabLadder)
 
