@@ -23,7 +23,7 @@ Public Module Dialogos
         For Each F As Form In Application.OpenForms
             If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
                 Dim Botoes = F.Controls.OfType(Of Button)().ToList()
-                Dim Texto = String.Join(" ", F.Controls.OfType(Of Control)().Where(Function(C) Not TypeOf C Is Button).Select(Function(C) C.Text))
+                Dim Texto = CStr(F.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F))
                 Mensagens.Add(F.Text & ": " & Texto)
                 Dim Escolha = If(Respostas.Count > 0, Respostas.Dequeue(), Nothing)
                 Dim Botao = If(Escolha Is Nothing, Botoes.FirstOrDefault(), Botoes.FirstOrDefault(Function(B) B.Text.Replace("&", "") = Escolha))
