@@ -47,12 +47,11 @@ Public Class frmImpressao
         Margem_S = CShort(PrintDocument1.DefaultPageSettings.Margins.Top)
         Margem_I = CShort(PrintDocument1.DefaultPageSettings.Margins.Bottom)
         ' This is how many ladder rows fit between the margins. For example, a height of 1100 with
-        ' margins of 100 and 100 over a cell height of 40 gives 900 / 40 = 22.5, which CInt rounds
-        ' to 22.
+        ' margins of 100 and 100 over a cell height of 40 gives 900 \ 40 = 22.
         LinhasPorPagina = CInt(((PrintDocument1.PrinterSettings.DefaultPageSettings.PaperSize.Height _
                                 - PrintDocument1.DefaultPageSettings.Margins.Bottom _
                                 - PrintDocument1.DefaultPageSettings.Margins.Top) _
-                                / Celula.Height))
+                                \ Celula.Height))
         Lin = 0
         ' Page numbering restarts with each print run.
         Pagina = 1
@@ -97,8 +96,8 @@ Public Class frmImpressao
             End If
         Next
 
-        ' If no routine is ticked, printing starts with the variable list, using rows sized to the
-        ' small font plus 3 units of spacing.
+        ' If no routine is ticked, printing starts with the variable list, using rows of the large
+        ' font's height, as ImprimeVariavel advances them.
         If foi = False Then
 
             For Each Item In lstRotinas.CheckedItems
@@ -109,7 +108,7 @@ Public Class frmImpressao
                     LinhasPorPagina = CInt(((PrintDocument1.PrinterSettings.DefaultPageSettings.PaperSize.Height _
                                           - PrintDocument1.DefaultPageSettings.Margins.Bottom _
                                           - PrintDocument1.DefaultPageSettings.Margins.Top) _
-                                          / (FontePequena.Height + 3)))
+                                          \ FonteGrande.Height))
                     ' Collection indexes start at 1, so the variable list starts at its first
                     ' item.
                     Lin = 1
@@ -147,8 +146,8 @@ Public Class frmImpressao
                     ColP += 1
 
                 End If
-                ' Printing of the list ends once Lin reaches Variaveis.Count.
-                If Lin >= Variaveis.Count Then
+                ' Printing of the list ends once Lin passes Variaveis.Count.
+                If Lin > Variaveis.Count Then
                     TemMais = False
                     ImprimirVariaveis = False
                     ColP = LinhasPorPagina
@@ -162,7 +161,7 @@ Public Class frmImpressao
             Dim Instruçoes As Collection
 
             'funçao para imprimir cada linha
-            For ColP = 0 To LinhasPorPagina
+            For ColP = 0 To LinhasPorPagina - 1
                 If ColP = 0 Then
                     modImpressao.Cabecalho(Cabecalho, Pagina, CShort(PrintDocument1.DefaultPageSettings.PaperSize.Width), g)
                 End If
@@ -205,13 +204,13 @@ Public Class frmImpressao
                             For Each Item In lstRotinas.CheckedItems
                                 If Item.ToString = "Variáveis" Then
                                     ' The variable list also starts on a new page. The row count
-                                    ' is recalculated for the smaller rows.
+                                    ' is recalculated for the variable rows.
                                     ImprimirVariaveis = True
                                     ' variáveis
                                     LinhasPorPagina = CInt(((PrintDocument1.PrinterSettings.DefaultPageSettings.PaperSize.Height _
                                                           - PrintDocument1.DefaultPageSettings.Margins.Bottom _
                                                           - PrintDocument1.DefaultPageSettings.Margins.Top) _
-                                                          / (FontePequena.Height + 3)))
+                                                          \ FonteGrande.Height))
                                     TemMais = True
                                     Lin = 1
                                     Exit For
@@ -235,6 +234,19 @@ Public Class frmImpressao
 
     End Sub
 
+    Private Sub frmImpressao_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono's preview has a ToolBar (.NET's, a ToolStrip, prints by itself) whose print button
+        ' does nothing; it prints here, as .NET's does, through a standard controller rather than
+        ' the preview's.
+        For Each Barra As ToolBar In PrintPreviewDialog1.Controls.OfType(Of ToolBar)()
+            AddHandler Barra.ButtonClick, Sub(s, a)
+                                              If a.Button IsNot Barra.Buttons(0) Then Exit Sub
+                                              PrintDocument1.PrintController = New Printing.StandardPrintController
+                                              PrintDocument1.Print()
+                                          End Sub
+        Next
+    End Sub
+
     Private Sub btnVisualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImprimir.Click
         PrintPreviewDialog1.ShowDialog()
     End Sub
@@ -246,6 +258,9 @@ Public Class frmImpressao
             ' apply to the next preview.
             PrintDocument1.DefaultPageSettings = PrintDialog1.PrinterSettings.DefaultPageSettings
             PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
+            ' Mono's PrintDialog also puts its own controller on the document, which the preview
+            ' would then keep, printing to the printer instead of previewing.
+            PrintDocument1.PrintController = New Printing.StandardPrintController
         End If
 
     End Sub
