@@ -108,7 +108,7 @@ Public Class EditorTests
             G.Seleciona_Simbolo(0, 1)
             J.tsbNF.PerformClick()
             Digitar(G, 1, "MW0") ' a 16-bit memory: not a bit, refused
-            Assert.StartsWith("Erro:", Mensagens.Single())
+            Assert.StartsWith("Erro: Tipo de variável não compatível.", Mensagens.Single())
             Assert.Equal("NF ?", Celula(G, 0, 1))
             Assert.True(Caixa.Visible)
             Assert.Equal(0, G.Coluna)
