@@ -1152,7 +1152,8 @@ Public Class Ladder
         ' older one is still inside waits until the older one leaves.
         SyncLock Me
             Do Until FinalizarThread
-                Application.DoEvents()
+                ' No Application.DoEvents here: this thread owns no window, and under Mono it would
+                ' pump the UI thread's one X11 queue at the same time as the UI thread.
                 If TeclaPressiona = 0 Then
                     If Em_Edicao Then
                         If (GetKeyState(27) And 4096) <> 0 Then TeclaPressiona = 27

@@ -7,7 +7,8 @@ Public Module Dialogos
 
     Public Respostas As New Queue(Of String)
     Public Mensagens As New List(Of String)
-    Private WithEvents Relogio As Timer
+    ' A UI timer ticks only on the thread that made it, and xunit may run each test on another one.
+    <ThreadStatic> Private Relogio As Timer
 
     Public Sub Responder(ByVal ParamArray Botoes() As String)
         For Each B In Botoes
@@ -15,11 +16,12 @@ Public Module Dialogos
         Next
         If Relogio Is Nothing Then
             Relogio = New Timer With {.Interval = 100}
+            AddHandler Relogio.Tick, AddressOf Relogio_Tick
             Relogio.Start()
         End If
     End Sub
 
-    Private Sub Relogio_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Relogio.Tick
+    Private Sub Relogio_Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each F As Form In Application.OpenForms
             If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
                 Dim Botoes = F.Controls.OfType(Of Button)().ToList()
