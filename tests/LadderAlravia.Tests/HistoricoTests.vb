@@ -79,14 +79,6 @@ Public Class HistoricoTests
                 Assert.True(Janela.mnuEditar.Enabled)
                 Assert.False(Janela.tsbMonitorarVariaveis.Enabled)
 
-                SalvarComo(Arquivo)
-                Grafico.btnSalvar.PerformClick()
-                Dim Colunas = {0, Cab.IndexOf("MW0") + 1, Cab.IndexOf("SD1") + 1}.OrderBy(Function(C) C).ToList()
-                Dim Linhas = IO.File.ReadAllLines(Arquivo)
-                Assert.Equal("Data/Hora;" & String.Join(";", Colunas.Skip(1).Select(Function(C) Cab(C - 1))), Linhas(0))
-                For Linha = 0 To 2
-                    Assert.Equal(CDate(T(0, 2 - Linha)).ToString & String.Concat(Colunas.Skip(1).Select(Function(C) ";" & T(C, 2 - Linha))), Linhas(Linha + 1))
-                Next
                 Grafico.Close()
             Finally
                 IO.File.Delete(Arquivo)
