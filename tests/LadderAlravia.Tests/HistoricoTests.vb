@@ -11,9 +11,11 @@ Public Class HistoricoTests
     End Function
 
     ''' <summary>
-    ''' Answers the chart's save dialog with the CSV type and this file name.
+    ''' Answers the chart's save dialog with the CSV type and this file name (the Desktop folder:
+    ''' see ProjetoTests.Arquivo).
     ''' </summary>
     Private Shared Sub SalvarComo(ByVal Arquivo As String)
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim Relogio As New Timer With {.Interval = 100}
         AddHandler Relogio.Tick, Sub()
                                      For Each F As Form In Application.OpenForms
@@ -79,6 +81,14 @@ Public Class HistoricoTests
                 Assert.True(Janela.mnuEditar.Enabled)
                 Assert.False(Janela.tsbMonitorarVariaveis.Enabled)
 
+                SalvarComo(Arquivo)
+                Grafico.btnSalvar.PerformClick()
+                Dim Colunas = {0, Cab.IndexOf("MW0") + 1, Cab.IndexOf("SD1") + 1}.OrderBy(Function(C) C).ToList()
+                Dim Linhas = IO.File.ReadAllLines(Arquivo)
+                Assert.Equal("Data/Hora;" & String.Join(";", Colunas.Skip(1).Select(Function(C) Cab(C - 1))), Linhas(0))
+                For Linha = 0 To 2
+                    Assert.Equal(CDate(T(0, 2 - Linha)).ToString & String.Concat(Colunas.Skip(1).Select(Function(C) ";" & T(C, 2 - Linha))), Linhas(Linha + 1))
+                Next
                 Grafico.Close()
             Finally
                 IO.File.Delete(Arquivo)

@@ -30,10 +30,13 @@ Public Class ProjetoTests
 
     ''' <summary>
     ''' Answers the window's file dialog with Caminho, or Cancel when Caminho is Nothing, through
-    ''' the controls of Mono's FileDialog.
+    ''' the controls of Mono's FileDialog. Mono's dialog starts in the folder it last saw (kept in
+    ''' ~/.mono) or, when that folder is gone, on the Desktop; it accepts no typed path while the
+    ''' folder it shows does not exist, so the Desktop folder is made.
     ''' </summary>
     Private Shared Sub Arquivo(ByVal Janela As frmPrincipal, ByVal Caminho As String)
         Dim D = Janela.OpenFileDialog1
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim Campo = Function(N As String) GetType(FileDialog).GetField(N, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(D)
         Quando(Function(F) F Is Campo("form"), Sub(F)
                                                     If Caminho Is Nothing Then CType(Campo("cancelButton"), Button).PerformClick() : Exit Sub
