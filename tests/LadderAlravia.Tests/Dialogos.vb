@@ -35,4 +35,31 @@ Public Module Dialogos
         Next
     End Sub
 
+    ''' <summary>
+    ''' Answers the next file dialog, through the controls of Mono's FileDialog, with Caminho and,
+    ''' when Tipo is given, that filter; Cancel when Caminho is Nothing. Mono's dialog starts in
+    ''' the folder it last saw (kept in ~/.mono) or, when that folder is gone, on the Desktop; it
+    ''' accepts no typed path while the folder it shows does not exist, so the Desktop folder is made.
+    ''' </summary>
+    Public Sub ResponderArquivo(ByVal Caminho As String, Optional ByVal Tipo As Integer = -1)
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
+        Dim Privado = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Controle = Function(D As FileDialog, Nome As String) GetType(FileDialog).GetField(Nome, Privado).GetValue(D)
+        Dim RelogioArquivo As New Timer With {.Interval = 100}
+        AddHandler RelogioArquivo.Tick, Sub()
+                                            For Each F As Form In Application.OpenForms
+                                                Dim Dono = F.GetType().GetField("owner", Privado)
+                                                Dim D = If(F.Visible AndAlso Dono IsNot Nothing, TryCast(Dono.GetValue(F), FileDialog), Nothing)
+                                                If D Is Nothing Then Continue For
+                                                RelogioArquivo.Dispose()
+                                                If Caminho Is Nothing Then CType(Controle(D, "cancelButton"), Button).PerformClick() : Exit Sub
+                                                If Tipo >= 0 Then CType(Controle(D, "fileTypeComboBox"), ComboBox).SelectedIndex = Tipo
+                                                CType(Controle(D, "fileNameComboBox"), ComboBox).Text = Caminho
+                                                CType(Controle(D, "openSaveButton"), Button).PerformClick()
+                                                Exit Sub
+                                            Next
+                                        End Sub
+        RelogioArquivo.Start()
+    End Sub
+
 End Module

@@ -10,29 +10,6 @@ Public Class HistoricoTests
         Return Tipo.GetField(Nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Objeto)
     End Function
 
-    ''' <summary>
-    ''' Answers the chart's save dialog with the CSV type and this file name (the Desktop folder:
-    ''' see ProjetoTests.Arquivo).
-    ''' </summary>
-    Private Shared Sub SalvarComo(ByVal Arquivo As String)
-        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
-        Dim Relogio As New Timer With {.Interval = 100}
-        AddHandler Relogio.Tick, Sub()
-                                     For Each F As Form In Application.OpenForms
-                                         Dim Dono = F.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                         If F.Visible AndAlso Dono IsNot Nothing AndAlso TypeOf Dono.GetValue(F) Is SaveFileDialog Then
-                                             Relogio.Stop()
-                                             Dim D = Dono.GetValue(F)
-                                             CType(Privado(GetType(FileDialog), D, "fileTypeComboBox"), ComboBox).SelectedIndex = 1
-                                             CType(Privado(GetType(FileDialog), D, "fileNameComboBox"), ComboBox).Text = Arquivo
-                                             CType(Privado(GetType(FileDialog), D, "openSaveButton"), Button).PerformClick()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        Relogio.Start()
-    End Sub
-
     Private Shared Function Pontos(ByVal Grafico As frmGrafico, ByVal Serie As String) As List(Of Double)
         Dim P = Grafico.Chart1.Series(Serie).Points
         Return Privado(P.GetType(), P, "Values")
@@ -81,7 +58,7 @@ Public Class HistoricoTests
                 Assert.True(Janela.mnuEditar.Enabled)
                 Assert.False(Janela.tsbMonitorarVariaveis.Enabled)
 
-                SalvarComo(Arquivo)
+                ResponderArquivo(Arquivo, 1) ' the CSV filter
                 Grafico.btnSalvar.PerformClick()
                 Dim Colunas = {0, Cab.IndexOf("MW0") + 1, Cab.IndexOf("SD1") + 1}.OrderBy(Function(C) C).ToList()
                 Dim Linhas = IO.File.ReadAllLines(Arquivo)

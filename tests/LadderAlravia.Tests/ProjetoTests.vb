@@ -28,23 +28,6 @@ Public Class ProjetoTests
                                                     End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Answers the window's file dialog with Caminho, or Cancel when Caminho is Nothing, through
-    ''' the controls of Mono's FileDialog. Mono's dialog starts in the folder it last saw (kept in
-    ''' ~/.mono) or, when that folder is gone, on the Desktop; it accepts no typed path while the
-    ''' folder it shows does not exist, so the Desktop folder is made.
-    ''' </summary>
-    Private Shared Sub Arquivo(ByVal Janela As frmPrincipal, ByVal Caminho As String)
-        Dim D = Janela.OpenFileDialog1
-        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
-        Dim Campo = Function(N As String) GetType(FileDialog).GetField(N, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(D)
-        Quando(Function(F) F Is Campo("form"), Sub(F)
-                                                    If Caminho Is Nothing Then CType(Campo("cancelButton"), Button).PerformClick() : Exit Sub
-                                                    CType(Campo("fileNameComboBox"), ComboBox).Text = Caminho
-                                                    CType(Campo("openSaveButton"), Button).PerformClick()
-                                                End Sub)
-    End Sub
-
     Private Shared Function Diagrama(ByVal Janela As frmPrincipal, ByVal Aba As Integer) As Ladder.Ladder
         Return Janela.tabPrograma.TabPages(Aba).Controls(0)
     End Function
@@ -91,7 +74,7 @@ Public Class ProjetoTests
         Try
             Janela.tabPrincipal.SelectedTab = Janela.tabLadder
             Responder("No")
-            Arquivo(Janela, IO.Path.Combine(Pasta, "Teste", "Teste.prj"))
+            ResponderArquivo(IO.Path.Combine(Pasta, "Teste", "Teste.prj"))
             Janela.tsbAbrir.PerformClick()
             Assert.Equal({"tabMain", "tabConta"}, Janela.tabPrograma.TabPages.Cast(Of TabPage).Select(Function(T) T.Name))
             Assert.Equal(enuTipo_de_simbolo.NA, Diagrama(Janela, 0).Simbolos(0, 1).Tipo)
@@ -173,7 +156,7 @@ Public Class ProjetoTests
         Dim Janela = AbrirJanelaPrincipal()
         Try
             Responder("No")
-            Arquivo(Janela, Nothing)
+            ResponderArquivo(Nothing)
             Janela.tsbAbrir.PerformClick()
             Janela.tsbNA.PerformClick()
             Assert.Equal(enuTipo_de_simbolo.NA, Diagrama(Janela, 0).Simbolos(0, 1).Tipo)
