@@ -13,9 +13,10 @@ Partial Public Class frmPrincipal
             lstTiposDeTag.Items(15).Selected = True
             dtgTAgs.CurrentCell = dtgTAgs.Rows(1).Cells(1)
 
-            ' The Projeto tab is shown first: Mono throws when the program tabs are removed while
-            ' one of their ladders has the focus.
+            ' The Projeto tab is shown and given the focus first: Mono throws when the program tabs
+            ' are removed while one of their ladders has the focus.
             tabPrincipal.SelectedTab = tabProjeto
+            trvConfig.Focus()
 
             ' The status form is shown and DoEvents lets it paint before the blocking load begins.
             ' It is closed at the end whether or not the load succeeds.
@@ -249,8 +250,9 @@ Partial Public Class frmPrincipal
         Subrotinas = New String(1, 0) {}
 
         ' The tabs are cleared before CriaMain so that the main routine's tab is the only one when
-        ' ListaSubrotinas and CriaVarRotinas run; the Projeto tab is shown first (see AbrirProjeto).
+        ' ListaSubrotinas and CriaVarRotinas run; the Projeto tab is shown and focused first (see AbrirProjeto).
         tabPrincipal.SelectedTab = tabProjeto
+        trvConfig.Focus()
         tabPrograma.TabPages.Clear()
 
         CriaMain()

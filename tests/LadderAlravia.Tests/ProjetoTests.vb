@@ -56,9 +56,12 @@ Public Class ProjetoTests
             Janela.dtgTAgs.BeginEdit(True)
             Janela.dtgTAgs.EditingControl.Text = "Partida"
             Janela.dtgTAgs.EndEdit()
+            Janela.btnEditarConfiguracao.PerformClick()
             Dim Config As clsConfiguracoes = Campo(Janela, "Config")
-            Config.CPU = enuTipoCPU.Trinium_CPU1A
             Config.PC.PortaEthernet.Porta = 5020
+            Responder("Yes")
+            Janela.btnEditarConfiguracao.PerformClick()
+            Config.CPU = enuTipoCPU.Trinium_CPU1A
             Quando(Function(F) TypeOf F Is frmSalvaProjeto, Sub(F)
                                                                  Dim S As frmSalvaProjeto = F
                                                                  S.txtNomeProjeto.Text = "Teste" : S.txtLocal.Text = Pasta : S.btnSalvar.PerformClick()
@@ -66,6 +69,11 @@ Public Class ProjetoTests
             Janela.tsbSalvar.PerformClick()
             Assert.Equal({"Teste.cfg", "Teste.prj", "Teste.var", "ladConta.lad", "ladMain.lad"},
                          IO.Directory.GetFiles(IO.Path.Combine(Pasta, "Teste")).Select(Function(A) IO.Path.GetFileName(A)).OrderBy(Function(A) A, StringComparer.Ordinal))
+            ' New from the Arquivo menu after the save, which left the focus in the ladder.
+            Responder("No")
+            Janela.NovoToolStripMenuItem.PerformClick()
+            Assert.Equal({"tabMain"}, Janela.tabPrograma.TabPages.Cast(Of TabPage).Select(Function(T) T.Name))
+            Assert.Equal("Sem Nome", Janela.txtNome.Text)
         Finally
             Fechar(Janela)
         End Try
