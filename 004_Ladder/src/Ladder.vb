@@ -1142,8 +1142,8 @@ Public Class Ladder
     ''' Runs on the worker thread started by Selecionar. It polls key states and posts one code in
     ''' TeclaPressiona, which Timer1_Tick consumes on the UI thread. While Em_Edicao is set, only
     ''' Esc (27) is posted, so typing into the edit boxes is not taken as grid navigation. C, V and
-    ''' L count only with Ctrl held and Shift up, giving 1084, 1103 and 1093; Z with Ctrl gives
-    ''' 1107 (undo), or 66643 (redo) with Shift too, as the Editar menu shows.
+    ''' L with Ctrl held and Shift up give 1084, 1103 and 1093; L alone gives 76 (vertical link
+    ''' below); Z with Ctrl gives 1107 (undo), or 66643 (redo) with Shift too, as the Editar menu shows.
     ''' </summary>
     Private Sub VarreTeclado()
 
@@ -1170,7 +1170,7 @@ Public Class Ladder
                     ElseIf (GetKeyState(86) And 4096) <> 0 Then
                         If tcl.CtrlKeyDown And tcl.ShiftKeyDown = False Then TeclaPressiona = 1103
                     ElseIf (GetKeyState(76) And 4096) <> 0 Then
-                        If tcl.CtrlKeyDown And tcl.ShiftKeyDown = False Then TeclaPressiona = 1093
+                        If Not (tcl.CtrlKeyDown And tcl.ShiftKeyDown) Then TeclaPressiona = If(tcl.CtrlKeyDown, 1093, 76)
                     ElseIf (GetKeyState(90) And 4096) <> 0 Then
                         If tcl.CtrlKeyDown Then TeclaPressiona = If(tcl.ShiftKeyDown, 66643, 1107)
                     ElseIf (GetKeyState(46) And 4096) <> 0 Then
@@ -1181,8 +1181,6 @@ Public Class Ladder
                         TeclaPressiona = 69
                     ElseIf (GetKeyState(189) And 4096) <> 0 Then
                         TeclaPressiona = 189
-                    ElseIf (GetKeyState(76) And 4096) <> 0 Then
-                        TeclaPressiona = 76
                     ElseIf (GetKeyState(34) And 4096) <> 0 Then
                         TeclaPressiona = 34
                     ElseIf (GetKeyState(33) And 4096) <> 0 Then

@@ -22,11 +22,11 @@ namespace System.Windows.Forms.DataVisualization.Charting
         Pie, Doughnut, Stock, Candlestick, Range, SplineRange, RangeBar, RangeColumn, Radar, Polar, ErrorBar
     }
 
-    public enum ChartValueType { Auto = 0, Time = 10 }
+    public enum ChartValueType { Auto, Time }
 
-    public enum MarkerStyle { None = 0, Circle = 2 }
+    public enum MarkerStyle { None, Circle }
 
-    public enum ChartImageFormat { Png = 1 }
+    public enum ChartImageFormat { Png }
 
     public abstract class ChartNamedElement
     {
@@ -55,8 +55,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
         }
 
         protected override void InsertItem(int index, T item) { item.Chart = chart; base.InsertItem(index, item); chart.Invalidate(); }
-        protected override void SetItem(int index, T item) { this[index].Chart = null; item.Chart = chart; base.SetItem(index, item); chart.Invalidate(); }
-        protected override void RemoveItem(int index) { this[index].Chart = null; base.RemoveItem(index); chart.Invalidate(); }
         protected override void ClearItems() { foreach (T item in this) item.Chart = null; base.ClearItems(); chart.Invalidate(); }
     }
 

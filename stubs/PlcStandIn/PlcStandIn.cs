@@ -19,11 +19,9 @@ static class PlcStandIn
     static readonly object Trava = new object();
 
     // What the PLC keeps.
-    internal static bool EmRun;
     internal static int Segundo, Minuto, Hora, DiaSemana, Dia, Mes, Ano;
     internal static readonly byte[] Tamanho = new byte[4];    // program size, most significant byte first
     internal static byte[] Programa = new byte[0];            // configuration then program bytes, as received
-    internal static int ComandosRF;
     internal static readonly bool[] Bits = new bool[65536];   // Modbus coils and inputs
     internal static readonly ushort[] Registros = new ushort[65536];
 
@@ -93,11 +91,11 @@ static class PlcStandIn
                     Responder(s, f, 0, Modelo);
                     return;
                 case 51: Programa = new byte[0]; Console.WriteLine("ERASE FLASH"); break;
-                case 52: EmRun = true; Console.WriteLine("RUN"); break;
-                case 53: EmRun = false; Console.WriteLine("STOP"); break;
+                case 52: Console.WriteLine("RUN"); break;
+                case 53: Console.WriteLine("STOP"); break;
                 case 54: Tamanho[2] = d0; Tamanho[3] = d1; Console.WriteLine("SIZE LOW {0} {1} -> {2} bytes", d0, d1, TamanhoTotal()); break;
                 case 55: Tamanho[0] = d0; Tamanho[1] = d1; Console.WriteLine("SIZE HIGH {0} {1} -> {2} bytes", d0, d1, TamanhoTotal()); break;
-                case 56: ComandosRF++; Console.WriteLine("CONFIGURE RF"); break;
+                case 56: Console.WriteLine("CONFIGURE RF"); break;
                 case 57: Segundo = d0; Minuto = d1; Relogio(); break;
                 case 64: Hora = d0; DiaSemana = d1; Relogio(); break;
                 case 65: Dia = d0; Mes = d1; Relogio(); break;

@@ -13,6 +13,7 @@ Public Class CLPTests
         Dim Janela = AbrirJanelaPrincipal()
         Dim Config As clsConfiguracoes = Campo(Janela, "Config")
         Config.PC.Interface_de_Gravação = enuInterface.Ethernet
+        Config.PC.PortaEthernet.strIP = "127.0.0.1"
         Config.PC.PortaEthernet.Porta = Porta
         Return Janela
     End Function

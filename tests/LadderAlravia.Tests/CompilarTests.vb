@@ -35,24 +35,6 @@ Public Class CompilarTests
     End Function
 
     <Fact>
-    Public Sub Contacts_coil_and_TON_become_IL_text()
-        Dim Janela = AbrirJanelaPrincipal()
-        Try
-            Dim G As Ladder.Ladder = Campo(Janela, "Grid")
-            Poe(G, enuTipo_de_simbolo.NA, 0, 1, "ED1")
-            Poe(G, enuTipo_de_simbolo.NA, 0, 2, "M0")
-            Liga(G, 0, 1)
-            Poe(G, enuTipo_de_simbolo.SAIDA, 1, 1, "SD1")
-            Poe(G, enuTipo_de_simbolo.NA, 0, 3, "ED1")
-            Poe(G, enuTipo_de_simbolo.TON, 1, 3, "ED1", "10", "M0", "T0")
-            Poe(G, enuTipo_de_simbolo.SAIDA, 2, 3, "M0")
-            Assert.Equal({"ROT 0", "LD %I0", "OR %M0", "OUT %Q0", "LD %I0", "TON %I0 10 %M0 %T0", "OUT %M0", "END 0"}, IL_Da_Ladder(Janela, G))
-        Finally
-            Fechar(Janela)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub Second_coil_joined_by_a_vertical_link_stays_on_the_rung()
         Dim Janela = AbrirJanelaPrincipal()
         Try

@@ -23,9 +23,9 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Theory>
-    <InlineData(enuTipoCPU.ConnFLEX, enuTipoDeModulo.HIBRIDO_2, GetType(clsHibrido2), 16, 16, 12, 4)>
-    <InlineData(enuTipoCPU.Trinium_CPU1A, enuTipoDeModulo.ESA01, GetType(clsModuloESA1), 0, 0, 8, 4)>
-    Public Sub Module_in_slot_1_is_created_listed_counted_and_framed(Modelo As enuTipoCPU, Tipo As enuTipoDeModulo, Classe As Type, ED As Integer, SD As Integer, EA As Integer, SA As Integer)
+    <InlineData(enuTipoCPU.ConnFLEX, enuTipoDeModulo.HIBRIDO_2, GetType(clsHibrido2), 16, 16, 12, 4, enuTipoDeModulo.HIBRIDO_1)>
+    <InlineData(enuTipoCPU.Trinium_CPU1A, enuTipoDeModulo.ESA01, GetType(clsModuloESA1), 0, 0, 8, 4, enuTipoDeModulo.Nenhum)>
+    Public Sub Module_in_slot_1_is_created_listed_counted_and_framed(Modelo As enuTipoCPU, Tipo As enuTipoDeModulo, Classe As Type, ED As Integer, SD As Integer, EA As Integer, SA As Integer, Slot0 As enuTipoDeModulo)
         Dim Janela = AbrirJanelaPrincipal()
         Try
             Janela.btnEditarConfiguracao.PerformClick()
@@ -36,6 +36,8 @@ Public Class ConfiguracaoTests
             Definir(Janela, "Barramento_01", Tipo)
             Selecionar(Janela, "Configurar comunicação")
             Definir(Janela, "Velocidade COM2", "4800")
+            Definir(Janela, "Velocidade COM1", "9600")
+            Definir(Janela, "EnderecoCOM1", CByte(7))
             Responder("Yes")
             Janela.btnEditarConfiguracao.PerformClick()
 
@@ -46,7 +48,8 @@ Public Class ConfiguracaoTests
             Selecionar(Janela, "Barramento_01")
             Assert.Same(CPU.Modulo1, Janela.PropertyGrid.SelectedObject)
             Dim Frame As Byte() = FrameConfiguracao(Config)
-            Assert.Equal(CByte(Tipo), Frame(1))
+            Assert.Equal({CByte(Slot0), CByte(Tipo), CByte(enuTipoDeModulo.Nenhum)}, Frame.Take(3))
+            Assert.Equal({CByte(7), CByte(3)}, Frame.Skip(17).Take(2)) ' COM1 address 7, 9600 is rate index 3
             Assert.Equal(CByte(2), Frame(22)) ' COM2 4800 is rate index 2
         Finally
             Fechar(Janela)

@@ -67,7 +67,7 @@ Public Class EditorTests
     End Sub
 
     <Fact>
-    Public Sub Keys_c_and_b_open_the_grid_lists_Enter_inserts_the_choice_and_Esc_gives_the_keys_back()
+    Public Sub Keys_c_and_b_open_the_grid_lists_Enter_inserts_the_choice_Esc_gives_the_keys_back_and_L_links_down()
         Dim J = Abrir()
         Try
             Dim G As Ladder.Ladder = Campo(J, "Grid")
@@ -83,6 +83,17 @@ Public Class EditorTests
             Evento(Contatos, "KeyDown", New KeyEventArgs(Keys.Enter))
             Digitar(G, 1, "M0")
             Assert.Equal("NF M0%M0", Celula(G, 0, 1))
+            ' L on an empty cell, read by the key scanner while the window is active, links it down.
+            G.Seleciona_Simbolo(3, 6)
+            Evento(Painel, "KeyDown", New KeyEventArgs(Keys.L))
+            Evento(Painel, "KeyPress", New KeyPressEventArgs("l"c))
+            Evento(Painel, "KeyUp", New KeyEventArgs(Keys.L))
+            Dim Limite = Now.AddSeconds(5)
+            Do Until G.Grupos.Any(Function(N) N.No1 = 64 And N.No2 = 74) Or Now > Limite
+                Application.DoEvents()
+            Loop
+            Assert.Contains(G.Grupos, Function(N) N.No1 = 64 And N.No2 = 74)
+            G.Seleciona_Simbolo(1, 1)
             Evento(Painel, "KeyPress", New KeyPressEventArgs("b"c))
             Assert.True(Blocos.Visible)
             Assert.False(Teclado.Enabled)

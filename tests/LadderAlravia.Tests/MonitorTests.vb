@@ -10,6 +10,7 @@ Public Class MonitorTests
         Dim Janela = AbrirJanelaPrincipal()
         Dim Config As clsConfiguracoes = Campo(Janela, "Config")
         Config.PC.Interface_de_Monitoramento = enuInterface.Ethernet
+        Config.PC.PortaEthernet.strIP = "127.0.0.1"
         Config.PC.PortaEthernet.Porta = Porta
         Dim Grid As Ladder.Ladder = Campo(Janela, "Grid")
         Grid.Seleciona_Simbolo(0, 1) : Grid.Novo_Simbolo(enuTipo_de_simbolo.NA, enuClasse_do_simbolo.Contato)
