@@ -14,6 +14,7 @@ Public Class frmImpressao
     Dim Pagina As Integer ' numero da pagina
     Dim ImprimirVariaveis As Boolean
     Dim Projeto As String
+    Dim Folha As Bitmap ' página desenhada para a impressora no Mono (PrintPage)
 
     Public Function Imprimir(ByVal Rotinas_ As Collection, _
                              ByVal Variaveis_ As Collection) As Boolean
@@ -126,6 +127,17 @@ Public Class frmImpressao
         Dim g As Graphics = e.Graphics
         Dim TemMais As Boolean = True
 
+        ' Mono's printer Graphics places DrawString text in points but lines in the page's
+        ' hundredths of an inch; there a printed page is drawn as the preview draws it, on a bitmap
+        ' (3 pixels per hundredth), and printed whole. The printer reads the bitmap when the page
+        ' ends, so it is kept until the next page.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            Folha = New Bitmap(e.PageBounds.Width * 3, e.PageBounds.Height * 3)
+            g = Graphics.FromImage(Folha)
+            g.Clear(Color.White)
+            g.ScaleTransform(3, 3)
+        End If
+
         If ImprimirVariaveis = True Then
 
             'funçao para imprimir cada rotina
@@ -224,6 +236,11 @@ Public Class frmImpressao
             Next ColP
         End If
 
+
+        If g IsNot e.Graphics Then
+            e.Graphics.DrawImage(Folha, e.PageBounds)
+            g.Dispose()
+        End If
 
         Pagina += 1
         If TemMais Then

@@ -3,7 +3,8 @@ Imports System.Drawing.Printing
 ''' <summary>
 ''' [print] Arquivo > Imprimir: frmImpressao's document, run through a preview controller, holds
 ''' every routine's rungs and then the variable list, each drawn once and inside the margins.
-''' Under Mono the preview controller too needs an installed printer (CUPS with its PDF printer).
+''' Under Mono the preview controller too needs an installed printer (CUPS with its PDF printer);
+''' the PDF that this printer writes in ~/PDF is read back with pdftoppm (poppler-utils).
 ''' </summary>
 Public Class ImpressaoTests
 
@@ -28,6 +29,9 @@ Public Class ImpressaoTests
             Variaveis.Add(New clsVariavel With {.Endereco = "%M998", .Nome = ""}, "%M998")
             Variaveis.Add(New clsVariavel With {.Endereco = "%M999", .Nome = "ULTIMA"}, "%M999")
             Dim Nomeadas = Variaveis.Cast(Of clsVariavel)().Count(Function(V) V.Nome <> "")
+            Dim PastaPdf = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+            Dim Pdfs = Function() If(IO.Directory.Exists(PastaPdf), IO.Directory.GetFiles(PastaPdf, "*.pdf"), {})
+            Dim PdfsAntes = Pdfs()
 
             AddHandler Relogio.Tick, Sub()
                                          Dim F = Application.OpenForms.OfType(Of LadderAlravia.frmImpressao)().FirstOrDefault()
@@ -39,6 +43,9 @@ Public Class ImpressaoTests
                                              F.PrintDocument1.Print()
                                              Margens = F.PrintDocument1.DefaultPageSettings.Margins
                                              Paginas.AddRange(Controle.GetPreviewPageInfo().Select(Function(P) New Bitmap(P.Image)))
+                                             ' Then to the printer, as the preview's print button does.
+                                             F.PrintDocument1.PrintController = New StandardPrintController
+                                             F.PrintDocument1.Print()
                                          Catch Ex As Exception
                                              Erro = Ex
                                          End Try
@@ -64,6 +71,35 @@ Public Class ImpressaoTests
             Assert.Equal(Nomeadas, Linhas)
             Dim PorPagina = Util \ modImpressao.Celula.Height, VarPorPagina = Util \ modImpressao.FonteGrande.Height
             Assert.Equal(CInt(Math.Ceiling(40 / PorPagina) + Math.Ceiling(5 / PorPagina) + Math.Ceiling(Nomeadas / VarPorPagina)), Paginas.Count)
+
+            ' The printed PDF shows what the preview shows: its pages, rendered at the preview's
+            ' size, have ink within 2 pixels of nearly every dark pixel of the preview.
+            Dim Pdf As String = Nothing, Tamanho As Long = -1, Fim = Now.AddSeconds(60)
+            Do Until (Pdf IsNot Nothing AndAlso New IO.FileInfo(Pdf).Length = Tamanho) OrElse Now > Fim
+                If Pdf IsNot Nothing Then Tamanho = New IO.FileInfo(Pdf).Length
+                Threading.Thread.Sleep(1000)
+                Pdf = Pdfs().Except(PdfsAntes).FirstOrDefault()
+            Loop
+            Assert.NotNull(Pdf)
+            Dim Prefixo = IO.Path.Combine(IO.Path.GetTempPath(), "impresso" & Guid.NewGuid().ToString("N"))
+            Process.Start("pdftoppm", "-gray -scale-to-x " & Largura & " -scale-to-y " & Altura & " """ & Pdf & """ " & Prefixo).WaitForExit()
+            Dim Folhas = IO.Directory.GetFiles(IO.Path.GetTempPath(), IO.Path.GetFileName(Prefixo) & "*.pgm").OrderBy(Function(A) A).ToArray()
+            Assert.Equal(Paginas.Count, Folhas.Length)
+            For i = 0 To Folhas.Length - 1
+                Dim Dados = IO.File.ReadAllBytes(Folhas(i)), Base = Dados.Length - Largura * Altura
+                Dim Perto = Function(X As Integer, Y As Integer) Enumerable.Range(Math.Max(Y - 2, 0), 5).Any(Function(V) V < Altura AndAlso Enumerable.Range(Math.Max(X - 2, 0), 5).Any(Function(U) U < Largura AndAlso Dados(Base + V * Largura + U) < 224))
+                Dim Total = 0, Faltam = 0
+                For Y = 0 To Altura - 1
+                    For X = 0 To Largura - 1
+                        If Paginas(i).GetPixel(X, Y).G >= 128 Then Continue For
+                        Total += 1
+                        If Not Perto(X, Y) Then Faltam += 1
+                    Next
+                Next
+                Assert.True(Faltam < Total * 0.05, "page " & (i + 1) & ": " & Faltam & " of " & Total & " dark pixels of the preview are not on the PDF")
+                IO.File.Delete(Folhas(i))
+            Next
+            IO.File.Delete(Pdf)
         Finally
             Relogio.Dispose()
             Fechar(Janela)
