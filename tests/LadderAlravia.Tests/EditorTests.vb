@@ -88,11 +88,7 @@ Public Class EditorTests
             Evento(Painel, "KeyDown", New KeyEventArgs(Keys.L))
             Evento(Painel, "KeyPress", New KeyPressEventArgs("l"c))
             Evento(Painel, "KeyUp", New KeyEventArgs(Keys.L))
-            Dim Limite = Now.AddSeconds(5)
-            Do Until G.Grupos.Any(Function(N) N.No1 = 64 And N.No2 = 74) Or Now > Limite
-                Application.DoEvents()
-            Loop
-            Assert.Contains(G.Grupos, Function(N) N.No1 = 64 And N.No2 = 74)
+            CLPSimulado.Esperar(Function() G.Grupos.Any(Function(N) N.No1 = 64 And N.No2 = 74))
             G.Seleciona_Simbolo(1, 1)
             Evento(Painel, "KeyPress", New KeyPressEventArgs("b"c))
             Assert.True(Blocos.Visible)
