@@ -13,7 +13,8 @@ XmlInclude(GetType(clsModuloED1)), _
 XmlInclude(GetType(clsModuloESA1)), _
 XmlInclude(GetType(clsModuloSD1)), _
 XmlInclude(GetType(clsHibrido1)), _
-XmlInclude(GetType(clsHibrido2))> _
+XmlInclude(GetType(clsHibrido2)), _
+XmlInclude(GetType(clsHibridoFentumI))> _
 Public Class clsCPU_Fentum
 
 #Region "Configurações da CPU"
