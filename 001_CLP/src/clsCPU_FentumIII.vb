@@ -600,6 +600,7 @@ End Class
 <Xml.Serialization.XmlInclude(GetType(clsModuloSD1))> _
 <Xml.Serialization.XmlInclude(GetType(clsHibrido1))> _
 <Xml.Serialization.XmlInclude(GetType(clsHibrido2))> _
+<Xml.Serialization.XmlInclude(GetType(clsHibridoFentumIII))> _
 Public Class clsCPU_FentumIII
     ''' <summary>
     ''' Clone does not copy this reference. A cloned CPU shares the same serial interface object.
