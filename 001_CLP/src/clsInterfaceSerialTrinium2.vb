@@ -363,7 +363,7 @@ Xml.Serialization.XmlInclude(GetType(clsInterfaceEthernetConnFlex))> Public Clas
     End Sub
 End Class
 
-<Serializable(), Xml.Serialization.XmlInclude(GetType(clsModuloED1)), Xml.Serialization.XmlInclude(GetType(clsModuloESA1)), Xml.Serialization.XmlInclude(GetType(clsModuloSD1)), Xml.Serialization.XmlInclude(GetType(clsHibrido1)), Xml.Serialization.XmlInclude(GetType(clsHibrido2))> Public Class clsCPU_FentumII
+<Serializable(), Xml.Serialization.XmlInclude(GetType(clsModuloED1)), Xml.Serialization.XmlInclude(GetType(clsModuloESA1)), Xml.Serialization.XmlInclude(GetType(clsModuloSD1)), Xml.Serialization.XmlInclude(GetType(clsHibrido1)), Xml.Serialization.XmlInclude(GetType(clsHibrido2)), Xml.Serialization.XmlInclude(GetType(clsHibridoFentumII))> Public Class clsCPU_FentumII
 #Region "Listas de opções"
 
     ''' <summary>
