@@ -20,13 +20,13 @@ Public Class clsSerialCOM
     <System.ComponentModel.TypeConverterAttribute(GetType(ListaDeBaudRate)), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Geral"), System.ComponentModel.DisplayName("Velocidade"), System.ComponentModel.Description("Velocidade da comunicação.")> _
     Property Velocidade() As String
         Get
-            ' Reading the property assigns Velocidade_ before returning it, so a get can change
-            ' the stored speed. Unlisted values are returned as they are.
+            ' Each listed speed is assigned to itself, so a get leaves the stored speed as it is.
+            ' Unlisted values are returned as they are.
             Select Case Velocidade_
                 Case enuVelocidade.BAUD_1200
                     Velocidade_ = enuVelocidade.BAUD_1200
                 Case enuVelocidade.BAUD_4800
-                    Velocidade_ = enuVelocidade.BAUD_2400
+                    Velocidade_ = enuVelocidade.BAUD_4800
                 Case enuVelocidade.BAUD_9600
                     Velocidade_ = enuVelocidade.BAUD_9600
                 Case enuVelocidade.BAUD_19200
