@@ -59,7 +59,7 @@ Public Class fmrRelatorioComm
 			' exclusive.
 			Valor = Rnd.Next(40, 70)
 			ProgressBar1.Value = Valor
-			Clipboard.SetDataObject(ImageList1.Images.Item(1))
+			OpErro()
 		End If
 		If Fechar Then
 			Dim I As Integer
