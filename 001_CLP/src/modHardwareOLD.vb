@@ -197,7 +197,7 @@ Public Class clsModuloESA2
     Private TipoSaida2_ As Byte
     Private TipoSaida3_ As Byte
     Private TipoSaida4_ As Byte
-    Public Function Clone() As clsModuloESA1
+    Public Function Clone() As clsModuloESA2
         ' MemberwiseClone makes a shallow copy. Every field here is a Byte or UInt16 value, so
         ' the copy shares no state with the original.
         Return MemberwiseClone()
@@ -442,7 +442,7 @@ Public Class clsModuloEA1
     Private FundoDeEscala14_ As UInt16 = 0
     Private FundoDeEscala15_ As UInt16 = 0
     Private FundoDeEscala16_ As UInt16 = 0
-    Public Function Clone() As clsModuloESA1
+    Public Function Clone() As clsModuloEA1
         ' A shallow copy is enough here because every field is a value type.
         Return MemberwiseClone()
     End Function
@@ -587,7 +587,7 @@ Public Class clsModuloEA2
     Private FundoDeEscala6_ As UInt16 = 0
     Private FundoDeEscala7_ As UInt16 = 0
     Private FundoDeEscala8_ As UInt16 = 0
-    Public Function Clone() As clsModuloESA1
+    Public Function Clone() As clsModuloEA2
         Return MemberwiseClone()
     End Function
     ''' <summary>
@@ -762,7 +762,7 @@ Public Class clsModuloSA1
     Private TipoSaida10_ As Byte
     Private TipoSaida11_ As Byte
     Private TipoSaida12_ As Byte
-    Public Function Clone() As clsModuloESA1
+    Public Function Clone() As clsModuloSA1
         Return MemberwiseClone()
     End Function
     ''' <summary>
@@ -881,7 +881,7 @@ Public Class clsModuloSA2
     Private TipoSaida6_ As Byte
     Private TipoSaida7_ As Byte
     Private TipoSaida8_ As Byte
-    Public Function Clone() As clsModuloESA1
+    Public Function Clone() As clsModuloSA2
         Return MemberwiseClone()
     End Function
     ''' <summary>
@@ -912,7 +912,7 @@ Public Class clsICO2
     ''' be serializable as well.
     ''' </summary>
     Public InterfaceEth_ As New clsInterfaceEthernetConnFlex
-    Public Function Clone() As clsInterfaceSerialTrinium
+    Public Function Clone() As clsICO2
         ' MemberwiseClone is a shallow copy. The clone refers to the same
         ' clsInterfaceEthernetConnFlex instance and the same InterfaceEth object as the
         ' original, so a change made through one is seen through the other.
