@@ -52,7 +52,7 @@ Module modCriaSimbolos
                         Grid.Coluna += 1
                         ' Second attempt, one column to the right. The block column must stay
                         ' below Colunas - 1 so that the cell to its right still exists.
-                        If VerificaAreaBloco(Altura, Grid) And Grid.Coluna < (Grid.Colunas - 1) Then
+                        If Grid.Coluna < (Grid.Colunas - 1) AndAlso VerificaAreaBloco(Altura, Grid) Then
                             Grid.Coluna -= 1
                             'cria uma ligação horizontal antes do símbolo
                             CriaLinhaH(Grid.Coluna, Grid.Linha, Grid)
@@ -65,7 +65,7 @@ Module modCriaSimbolos
                             ' Third and last attempt, two columns to the right of the original
                             ' cursor, with two horizontal fillers in front of the block.
                             Grid.Coluna += 1
-                            If VerificaAreaBloco(Altura, Grid) And Grid.Coluna < (Grid.Colunas - 1) Then
+                            If Grid.Coluna < (Grid.Colunas - 1) AndAlso VerificaAreaBloco(Altura, Grid) Then
                                 ' Go back to the original column, which receives the first filler.
                                 ' The next column receives the second filler and the one after it
                                 ' gets the block.
@@ -331,7 +331,7 @@ Module modCriaSimbolos
             Grid.Simbolos(i, Linha_).Classe = CLP.enuClasse_do_simbolo.Comentario
             Grid.Simbolos(i, Linha_).No1 = 0
             Grid.Simbolos(i, Linha_).No2 = 0
-            Grid.Simbolos(Grid.Coluna, Linha_).Altura = 1
+            Grid.Simbolos(i, Linha_).Altura = 1
             Grid.Simbolos(i, Linha_).Operandos = New Collection
         Next
         ' The comment text is kept only in column 0. The other cells of the row only reserve
@@ -1650,7 +1650,7 @@ Module modCriaSimbolos
             Case CLP.enuClasse_do_simbolo.Comentario
                 ' A comment on row 0 is never deleted.
                 If Linha_ > 0 Then
-                    For i As Integer = 0 To Grid.Colunas
+                    For i As Integer = 0 To Grid.Colunas - 1
                         CriaNOP(i, Linha_, Grid)
                     Next
                     Redesenha_regiao(Linha_, Grid)
