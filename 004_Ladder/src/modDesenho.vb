@@ -58,6 +58,7 @@ Module modDesenho
 
         Select Case Zoom
             Case 1                                         '1 ZOOM
+                LiberaFontes(Grid)
                 Grid.FontePequena = New Font("arial", 6, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteMedia = New Font("arial", 7, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteGrande = New Font("arial", 8, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
@@ -67,6 +68,7 @@ Module modDesenho
                 ' and 3.
                 Grid.Traco.Width = 1
             Case 2                                         '2 ZOOM
+                LiberaFontes(Grid)
                 Grid.FontePequena = New Font("arial", 7, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteMedia = New Font("arial", 8, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteGrande = New Font("arial", 9, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
@@ -74,6 +76,7 @@ Module modDesenho
                 Grid.Celula.Height = 40
                 Grid.Traco.Width = 2
             Case 3                                         '3 ZOOM
+                LiberaFontes(Grid)
                 Grid.FontePequena = New Font("arial", 8, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteMedia = New Font("arial", 9, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
                 Grid.FonteGrande = New Font("arial", 10, System.Drawing.FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte))
@@ -86,6 +89,12 @@ Module modDesenho
         ' horizontal lines at the last column.
         Grid.Panel1.Width = Grid.Colunas * Grid.Celula.Width + Grid.Margem_E + Grid.Margem_D
         Grid.Panel1.Height = Grid.Linhas * Grid.Celula.Height + Grid.Margem_S + Grid.Margem_I
+    End Sub
+
+    Private Sub LiberaFontes(ByRef Grid As Ladder)
+        Grid.FontePequena.Dispose()
+        Grid.FonteMedia.Dispose()
+        Grid.FonteGrande.Dispose()
     End Sub
     '------------------------------------------------------------------------------------------------------------------
 
@@ -378,7 +387,7 @@ Module modDesenho
             ponto1.Y = CInt(Lin * Grid.Celula.Height + 15 + areaLinha.Height / 2 + Grid.Margem_S)
             ponto2.X = Grid.Margem_E + 10
             ponto2.Y = ponto1.Y
-            Gp.DrawLine(New Pen(Color.DarkGray, 1), ponto1, ponto2)
+            Gp.DrawLine(Pens.DarkGray, ponto1, ponto2)
         End If
 
         ' Neighbour handling runs only outside monitoring; in monitoring the two-pass redraw takes
@@ -3153,6 +3162,7 @@ Module modDesenho
         ' blue frame; other symbols get a light blue frame 1, 2 or 3 rows tall according to
         ' Altura. Any other Altura draws no frame.
         Dim Gp As Graphics = Grid.Panel1.CreateGraphics()
+        Dim Caneta As New Pen(Color.LightBlue, 2)
         Grid.Celula.Y = CInt(Linha_ * Grid.Celula.Height + Grid.Margem_S) 'posição y inicial da celula no paintbox
         Grid.Celula.X = (Coluna_ * Grid.Celula.Width) + Grid.Margem_E          'posição x inicial da celula no paintbox
         If Grid.Simbolos(Coluna_, Linha_).Classe = enuClasse_do_simbolo.Comentario Then
@@ -3162,16 +3172,18 @@ Module modDesenho
             Grid.Celula.X = CInt(Grid.Margem_E)
             ' Width is the whole row minus the right margin and twice the line width, so the frame
             ' stays just inside the comment box.
-            Gp.DrawRectangle(New Pen(Color.Blue, 2), Grid.Celula.X + 2, Grid.Celula.Y + 2, (Grid.Colunas * Grid.Celula.Width) - (2 * Grid.Traco.Width) - Grid.Margem_D, Grid.Celula.Height - 4)
+            Caneta.Color = Color.Blue
+            Gp.DrawRectangle(Caneta, Grid.Celula.X + 2, Grid.Celula.Y + 2, (Grid.Colunas * Grid.Celula.Width) - (2 * Grid.Traco.Width) - Grid.Margem_D, Grid.Celula.Height - 4)
         ElseIf Grid.Simbolos(Coluna_, Linha_).Altura = 1 Then
-            Gp.DrawRectangle(New Pen(Color.LightBlue, 2), Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, Grid.Celula.Height - 4)
+            Gp.DrawRectangle(Caneta, Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, Grid.Celula.Height - 4)
         ElseIf Grid.Simbolos(Coluna_, Linha_).Altura = 2 Then
             ' An Altura 2 block is framed over its own row and the one below, matching the area
             ' the block drawers fill.
-            Gp.DrawRectangle(New Pen(Color.LightBlue, 2), Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, (2 * Grid.Celula.Height) - 4)
+            Gp.DrawRectangle(Caneta, Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, (2 * Grid.Celula.Height) - 4)
         ElseIf Grid.Simbolos(Coluna_, Linha_).Altura = 3 Then
-            Gp.DrawRectangle(New Pen(Color.LightBlue, 2), Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, (3 * Grid.Celula.Height) - 4)
+            Gp.DrawRectangle(Caneta, Grid.Celula.X + 2, Grid.Celula.Y + 2, Grid.Celula.Width - 4, (3 * Grid.Celula.Height) - 4)
         End If
+        Caneta.Dispose()
         Gp.Dispose()
     End Sub
 
@@ -3211,6 +3223,7 @@ Module modDesenho
         Gp.FillRectangle(Brushes.White, 0, ponto1.Y, CInt(Grid.Margem_E), ponto2.Y - ponto1.Y)
         ' The rail sits at Margem_E - 1, where NOP's column 0 ticks start.
         Gp.DrawLine(lapis, Grid.Margem_E - 1, ponto1.Y, Grid.Margem_E - 1, ponto2.Y)
+        lapis.Dispose()
 
         ' The ByVal parameter is reused as the loop counter. Its starting value was copied to
         ' PrimeiraLinha_ above, and the caller's variable is not affected.
