@@ -193,7 +193,7 @@ Module modDiagrama
         Dim Contador As Integer
 
         ' Verifica todos grupos.
-        For Contador = 0 To Grid.Grupos.GetLength(0) - 1
+        For Contador = Grid.Grupos.GetLength(0) - 1 To 0 Step -1
             ' This is the column part of the link's second node, which equals the link's column
             ' plus one.
             No_ = Grid.Grupos(Contador).No2 Mod Grid.Colunas
@@ -203,7 +203,7 @@ Module modDiagrama
             If CShort(Grid.Grupos(Contador).No1 \ Grid.Colunas) = Linha And No_ > ColunaInicial Then
 
                 ' Verifica se a ligação está na coluna de origem.
-                If No_ = Grid.Colunas Then
+                If No_ = Grid.Colunas - 1 Then
 
                     ' Não rola o nó, apenas à exclui.
                     Exclui_No_Por_Indice(Contador, Grid)
@@ -295,7 +295,7 @@ Module modDiagrama
         Refaz_As_Partes_Dos_Blocos(LinhaInicial, Grid.Linhas - 1, Grid)
 
         ' Move as ligações.
-        Rola_Ligacoes_Para_Baixo(LinhaInicial, Grid)
+        If LinhaInicial > 0 Then Rola_Ligacoes_Para_Baixo(LinhaInicial, Grid)
 
     End Sub
 
@@ -1276,6 +1276,8 @@ Module modDiagrama
 
         Else
             ' Copia as linhas
+            ' Row 0 stays in place, as in Inserir_Linha.
+            If Linha_ = 0 And Grid.Linhas > 1 Then Linha_ = 1
             For Linha = Linha_ To Linha_ + Copiados.GetLength(1) - 1
 
                 ' Each copied row first gets a blank row. Its links are added after this call. The
