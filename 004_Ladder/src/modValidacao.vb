@@ -31,10 +31,10 @@ Public Module modValidacao
 
             If TipoFound Then
                 ' The range check is inclusive: with VMin 0 and VMax 255, "255" passes and "256"
-                ' fails. CInt rounds any fraction that IsNumeric accepts, with halves going to the
-                ' even number ("2.5" becomes 2). A value outside the Integer range throws instead
-                ' of being reported.
-                If (CInt(Op.Valor) >= CInt(Op.VMin)) And (CInt(Op.Valor) <= CInt(Op.VMax)) Then
+                ' fails. Any fraction that IsNumeric accepts is rounded, with halves going to the
+                ' even number ("2.5" becomes 2). A value outside the Integer range is reported
+                ' as invalid.
+                If (Math.Round(CDbl(Op.Valor)) >= CInt(Op.VMin)) And (Math.Round(CDbl(Op.Valor)) <= CInt(Op.VMax)) Then
                     ValorInvalido = False
                 Else
                     ValorInvalido = True
@@ -198,7 +198,7 @@ Public Module modValidacao
                             Next
 
                             If TipoFound Then
-                                If (CInt(Op.Valor) >= CInt(Op.VMin)) And (CInt(Op.Valor) <= CInt(Op.VMax)) Then
+                                If (Math.Round(CDbl(Op.Valor)) >= CInt(Op.VMin)) And (Math.Round(CDbl(Op.Valor)) <= CInt(Op.VMax)) Then
                                     ValorInvalido = False
                                 Else
                                     ValorInvalido = True
@@ -390,9 +390,9 @@ Public Module modValidacao
                     Next
                     'Se o ponto 1 for livre
                     If Not SemNo Then
-                        ' Passing 0, 0 means cell (0,0) is never counted as a match for a wire
+                        ' Passing -1, -1 means no cell is left out of the search for a wire
                         ' end.
-                        If Not modValidacao.BuscaNo(Grid, Grid.Grupos(GrupoCount).No1, 0, 0) Then
+                        If Not modValidacao.BuscaNo(Grid, Grid.Grupos(GrupoCount).No1, -1, -1) Then
                             Erro = New CLP.clsErro
                             Erro.Erro = "Sem conexão"
                             Erro.SunRotina = Grid.Parent.Name
@@ -415,7 +415,7 @@ Public Module modValidacao
                     Next
                     'Se o ponto 2 for livre
                     If Not SemNo Then
-                        If Not modValidacao.BuscaNo(Grid, Grid.Grupos(GrupoCount).No2, 0, 0) Then
+                        If Not modValidacao.BuscaNo(Grid, Grid.Grupos(GrupoCount).No2, -1, -1) Then
                             Erro = New CLP.clsErro
                             Erro.Erro = "Sem conexão"
                             Erro.SunRotina = Grid.Parent.Name
