@@ -5,13 +5,14 @@ Public Class Form1
         With lado
             .Name = "lad"
 
-            ' Sized from the form's outer Width and Height; anchoring all four sides then keeps
+            ' Sized from the form's client area; anchoring all four sides then keeps
             ' its margins on resize.
-            .Width = Width
-            .Height = Height
+            .Width = ClientSize.Width
+            .Height = ClientSize.Height
             .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
         End With
         Me.Controls.Add(lado)
+        lado.BringToFront()
 
     End Sub
 End Class
