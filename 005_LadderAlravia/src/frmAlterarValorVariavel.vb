@@ -204,58 +204,61 @@ Public Class frmAlterarValorVariavel
                     End If
                 End If
 
-                Dim x As Integer
-                x = dtgSetVar(2, e.RowIndex).Value
+                Try
+                    Dim x As Integer
+                    x = dtgSetVar(2, e.RowIndex).Value
 
-                ' Address is a per-type base plus EnderecoAbsoluto, e.g. Tempo at 12 goes to 8512.
-                ' Every write is read back into ValorMonitorado; types without a case send
-                ' nothing.
-                Select Case v.Tipo
-                    Case modEnum.enuTipos_De_Dados.Saidas_Digitais
-                        iEndereco = 0 + v.EnderecoAbsoluto
-                        Modmaster.EscreverBit(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerSaidaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Entradas_Digitais
-                        iEndereco = 1000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverBit(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Memorias_bits
-                        iEndereco = 5000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverBit(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Memorias_8_bits
-                        iEndereco = 0 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Saidas_Analogicas
-                        iEndereco = 3000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Entradas_Analogicas
-                        iEndereco = 4000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Memorias_32_bits_unsigned
-                        iEndereco = 7000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Acumulador_timers
-                        iEndereco = 8500 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Memorias_16_bits
-                        iEndereco = 9000 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case modEnum.enuTipos_De_Dados.Memorias_retentivas_16_bits
-                        iEndereco = 9500 + v.EnderecoAbsoluto
-                        Modmaster.EscreverWord(iEndereco, x)
-                        v.ValorMonitorado = Modmaster.LerWord(iEndereco)
-                    Case Else
-                End Select
-                If Pode_Apos_Sair_Fechar Then
-                    Modmaster.FecharPorta()
-                End If
+                    ' Address is a per-type base plus EnderecoAbsoluto, e.g. Tempo at 12 goes to 8512.
+                    ' Every write is read back into ValorMonitorado; types without a case send
+                    ' nothing.
+                    Select Case v.Tipo
+                        Case modEnum.enuTipos_De_Dados.Saidas_Digitais
+                            iEndereco = 0 + v.EnderecoAbsoluto
+                            Modmaster.EscreverBit(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerSaidaDigital(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Entradas_Digitais
+                            iEndereco = 1000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverBit(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Memorias_bits
+                            iEndereco = 5000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverBit(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerEntradaDigital(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Memorias_8_bits
+                            iEndereco = 0 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Saidas_Analogicas
+                            iEndereco = 3000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Entradas_Analogicas
+                            iEndereco = 4000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Memorias_32_bits_unsigned
+                            iEndereco = 7000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Acumulador_timers
+                            iEndereco = 8500 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Memorias_16_bits
+                            iEndereco = 9000 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case modEnum.enuTipos_De_Dados.Memorias_retentivas_16_bits
+                            iEndereco = 9500 + v.EnderecoAbsoluto
+                            Modmaster.EscreverWord(iEndereco, x)
+                            v.ValorMonitorado = Modmaster.LerWord(iEndereco)
+                        Case Else
+                    End Select
+                Finally
+                    If Pode_Apos_Sair_Fechar Then
+                        Modmaster.FecharPorta()
+                    End If
+                End Try
 
                 ' The cell shows what was read back, not what was typed.
                 dtgSetVar(2, e.RowIndex).Value = v.ValorMonitorado
