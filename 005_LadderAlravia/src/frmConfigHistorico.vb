@@ -21,6 +21,7 @@ Public Class frmConfigHistorico
     Public Sub CarregaVar()
         Dim var As CLP.clsVariavel
         cmbVar.Items.Clear()
+        cmbVar.AutoCompleteCustomSource.Clear()
 
         For Each var In CLP.modVariaveis.Variaveis
             ' A named variable stays offered until it is in both history and chart.
