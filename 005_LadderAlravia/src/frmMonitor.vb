@@ -40,7 +40,7 @@ Public Class frmMonitor
         Else
             ComboBoxVarIsFocused = False
             ' Grid state is saved only with more than one row; -1 marks that nothing was saved,
-            ' and the restore below skips it under the same test.
+            ' and the restore below skips it.
             If dtgTAgs.RowCount > 1 Then
                 IgnorarEfeitoSelecaoPelaVarTickFirstRow = dtgTAgs.FirstDisplayedScrollingRowIndex
                 If dtgTAgs.SelectedRows.Count > 0 Then
@@ -69,9 +69,9 @@ Public Class frmMonitor
             cmbVar.SelectionLength = ComboBoxVarTickSelectionLength
         Else
             dtgTAgs.Focus()
-            If dtgTAgs.RowCount > 1 Then
-                dtgTAgs.FirstDisplayedScrollingRowIndex = IgnorarEfeitoSelecaoPelaVarTickFirstRow
-                dtgTAgs.Rows(DtgSelectedRow).Selected = True
+            If dtgTAgs.RowCount > 1 AndAlso IgnorarEfeitoSelecaoPelaVarTickFirstRow >= 0 Then
+                dtgTAgs.FirstDisplayedScrollingRowIndex = Math.Min(IgnorarEfeitoSelecaoPelaVarTickFirstRow, dtgTAgs.RowCount - 1)
+                dtgTAgs.Rows(Math.Min(DtgSelectedRow, dtgTAgs.RowCount - 1)).Selected = True
             End If
 
         End If
@@ -98,6 +98,7 @@ Public Class frmMonitor
 
     Sub CarregaVar()
         cmbVar.Items.Clear()
+        cmbVar.AutoCompleteCustomSource.Clear()
         For Each xvar As CLP.clsVariavel In CLP.modVariaveis.Variaveis
             ' Only named variables not yet monitored are offered, so an added variable leaves this
             ' list at the next reload.
