@@ -137,9 +137,9 @@ Partial Public Class frmPrincipal
     ''' </summary>
     Private Sub dtgTAgs_CellEnter(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtgTAgs.CellEnter
         If e.RowIndex = dtgTAgs.Rows.Count - 1 Then
-            ' Needs an item selected in lstTiposDeTag, because SelectedItems(0) is read without a
-            ' count check. For tag types 15 and 16 the button keeps its previous state.
-            If lstTiposDeTag.SelectedItems(0).Tag <> 15 And lstTiposDeTag.SelectedItems(0).Tag <> 16 Then
+            ' With no item selected in lstTiposDeTag, or for tag types 15 and 16, the button keeps
+            ' its previous state.
+            If lstTiposDeTag.SelectedItems.Count > 0 AndAlso (lstTiposDeTag.SelectedItems(0).Tag <> 15 And lstTiposDeTag.SelectedItems(0).Tag <> 16) Then
                 btnExcluirVar.Enabled = True
             End If
         Else
