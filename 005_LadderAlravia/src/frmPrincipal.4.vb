@@ -20,15 +20,19 @@ Partial Public Class frmPrincipal
                     If UCase(L.Name) = UCase("lad" & TreeView1.SelectedNode.Text) Then
                         ' The key is built from the old ladder name, so it must be removed before
                         ' L.Name changes; after the rename it could no longer be found.
+                        Dim Pos As Integer = tabPrograma.TabPages.IndexOf(C) + 1
                         Projeto.Rotinas.Remove("key" & L.Name)
                         L.Name = "lad" & Nome
                         C.Name = "tab" & Nome
                         C.Text = Nome
                         TreeView1.SelectedNode.Text = Nome
-                        ' Collection.Add appends, so the renamed routine moves to the last
-                        ' position and gets the last index when ListaSubrotinas rebuilds the
-                        ' table.
-                        Projeto.Rotinas.Add(L.Name, "key" & L.Name)
+                        ' The renamed routine is inserted back at its tab position, so it keeps
+                        ' its index when ListaSubrotinas rebuilds the table.
+                        If Pos <= Projeto.Rotinas.Count Then
+                            Projeto.Rotinas.Add(L.Name, "key" & L.Name, Pos)
+                        Else
+                            Projeto.Rotinas.Add(L.Name, "key" & L.Name)
+                        End If
                         ListaSubrotinas() : CriaVarRotinas(Subrotinas)
                         Exit For
                     End If
