@@ -296,25 +296,26 @@ Partial Public Class frmPrincipal
 
         ' The clock is sent in four frames in a fixed order: seconds/minutes, hour/weekday,
         ' day/month, year. A failure stops the sequence and closes the port with False.
-        If ProtocoloSerial1.EnviaSegMin(Config.PC.Endereco_CLP, CByte(Now.Second), CByte(Now.Minute), False) = False Then
+        Dim Agora As Date = Now
+        If ProtocoloSerial1.EnviaSegMin(Config.PC.Endereco_CLP, CByte(Agora.Second), CByte(Agora.Minute), False) = False Then
             ProtocoloSerial1.FecharPorta(False)
             Return False
         End If
 
         ' DayOfWeek runs from Sunday = 0 to Saturday = 6, so the controller gets 1 to 7. For
         ' example, Wednesday (3) is sent as 4.
-        If ProtocoloSerial1.EnviaHoraDiaSemana(Config.PC.Endereco_CLP, CByte(Now.Hour), CByte(Now.DayOfWeek + 1), False) = False Then
+        If ProtocoloSerial1.EnviaHoraDiaSemana(Config.PC.Endereco_CLP, CByte(Agora.Hour), CByte(Agora.DayOfWeek + 1), False) = False Then
             ProtocoloSerial1.FecharPorta(False)
             Return False
         End If
-        If ProtocoloSerial1.EnviaDiaMes(Config.PC.Endereco_CLP, CByte(Now.Day), CByte(Now.Month), False) = False Then
+        If ProtocoloSerial1.EnviaDiaMes(Config.PC.Endereco_CLP, CByte(Agora.Day), CByte(Agora.Month), False) = False Then
             ProtocoloSerial1.FecharPorta(False)
             Return False
         End If
         ' The year goes out as an Integer because it does not fit in a Byte. It is the last step
         ' of the sequence and the only one passing True, the same flag the single-command methods
         ' pass.
-        If ProtocoloSerial1.EnviaAno(Config.PC.Endereco_CLP, Now.Year, True) = False Then
+        If ProtocoloSerial1.EnviaAno(Config.PC.Endereco_CLP, Agora.Year, True) = False Then
             ProtocoloSerial1.FecharPorta(False)
             Return False
         End If
