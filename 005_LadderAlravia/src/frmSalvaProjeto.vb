@@ -35,9 +35,13 @@ Public Class frmSalvaProjeto
     Private Sub txtNomeProjeto_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNomeProjeto.TextChanged
         If IsLetterOrDigit_(txtNomeProjeto.Text) = False Then
             MsgBox("O nome do projeto não pode conter os caracteres: '@#$%¨&*-+=|\/´`^~?;:.><,", MsgBoxStyle.Information, "Aviso")
-            ' Drops only the last character, expecting the rejected one was just typed at the end;
+            ' Drops every rejected character, wherever it is in the text;
             ' assigning Text raises this handler again.
-            txtNomeProjeto.Text = txtNomeProjeto.Text.Remove(txtNomeProjeto.Text.Length - 1, 1)
+            Dim texto As String = ""
+            For Each c As Char In txtNomeProjeto.Text
+                If IsLetterOrDigit_(c.ToString) Then texto &= c
+            Next
+            txtNomeProjeto.Text = texto
             txtNomeProjeto.SelectionStart = txtNomeProjeto.TextLength
         End If
     End Sub
