@@ -242,7 +242,7 @@ Module modForm
         End If
 
         If Data.RowCount > 0 Then
-            Data.FirstDisplayedScrollingRowIndex = Primeiralinha
+            Data.FirstDisplayedScrollingRowIndex = Min(Primeiralinha, Data.RowCount - 1)
 
         End If
     End Sub
