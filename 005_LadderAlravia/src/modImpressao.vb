@@ -51,6 +51,7 @@ Partial Module modImpressao
     Public Sub Ajusta_Zoom(ByVal Zoom As Byte)
         Select Case Zoom
             Case 1
+                LiberaFontes()
                 FontePequena = New Font("arial", 4, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteMedia = New Font("arial", 5, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteGrande = New Font("arial", 7, FontStyle.Regular, GraphicsUnit.Point, 1)
@@ -58,6 +59,7 @@ Partial Module modImpressao
                 Celula.Height = 30
                 Traco.Width = 1
             Case 2
+                LiberaFontes()
                 FontePequena = New Font("arial", 7, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteMedia = New Font("arial", 8, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteGrande = New Font("arial", 9, FontStyle.Regular, GraphicsUnit.Point, 1)
@@ -65,6 +67,7 @@ Partial Module modImpressao
                 Celula.Height = 40
                 Traco.Width = 2
             Case 3
+                LiberaFontes()
                 FontePequena = New Font("arial", 8, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteMedia = New Font("arial", 9, FontStyle.Regular, GraphicsUnit.Point, 1)
                 FonteGrande = New Font("arial", 10, FontStyle.Regular, GraphicsUnit.Point, 1)
@@ -73,6 +76,12 @@ Partial Module modImpressao
                 Traco.Width = 2
         End Select
 
+    End Sub
+
+    Private Sub LiberaFontes()
+        If FontePequena IsNot Nothing Then FontePequena.Dispose()
+        If FonteMedia IsNot Nothing Then FonteMedia.Dispose()
+        If FonteGrande IsNot Nothing Then FonteGrande.Dispose()
     End Sub
 
     ''' <summary>
@@ -228,7 +237,9 @@ Partial Module modImpressao
             p3.Y = Lin * Celula.Height + 15 + Re.Height / 2 + Margem_S
             p4.X = Margem_E + 10
             p4.Y = p3.Y
-            GR.DrawLine(New Pen(Color.DarkGray, 1), p3, p4)
+            Using Caneta As New Pen(Color.DarkGray, 1)
+                GR.DrawLine(Caneta, p3, p4)
+            End Using
         End If
     End Sub
 
@@ -2171,7 +2182,9 @@ Partial Module modImpressao
 
         ' The rail spans exactly one cell height, from this row's top to the next row's top, so
         ' consecutive rows join into one continuous line.
-        GR.DrawLine(New Pen(Color.DarkGray, 2), Margem_E - 1, p3.Y, Margem_E - 1, p4.Y)
+        Using Caneta As New Pen(Color.DarkGray, 2)
+            GR.DrawLine(Caneta, Margem_E - 1, p3.Y, Margem_E - 1, p4.Y)
+        End Using
 
         ponto1.X = Margem_E - 1
         ponto1.Y = Posicao * Celula.Height + 15 + (Re2.Height / 2) + Margem_S
@@ -2196,7 +2209,6 @@ Partial Module modImpressao
         Dim p1, p2 As Point
         p1 = New Point
         p2 = New Point
-        Dim Caneta As New Pen(Color.Black, 1)
 
         p1.X = Margem_E
         p1.Y = (Linha * FonteGrande.Height) + Margem_S
@@ -2234,6 +2246,7 @@ Partial Module modImpressao
         p2.Y = (Linha * FonteGrande.Height) + Margem_S + FontePequena.Height
 
         GR.DrawLine(Caneta, p1, p2)
+        Caneta.Dispose()
 
         p1.Y = p1.Y + FontePequena.Height * 0.2
         p2.Y = p2.Y + FontePequena.Height * 0.2
@@ -2263,6 +2276,7 @@ Partial Module modImpressao
         p2.Y = Margem_S - (Celula.Height * 0.8)
 
         GR.DrawLine(Caneta, p1, p2)
+        Caneta.Dispose()
 
         p1.Y = p1.Y - 20
 
