@@ -27,7 +27,10 @@ Module modSalvar
 
         End If
 
-        SalvaConfig(Config, Proj.Local, Proj.Nome)
+        If SalvaConfig(Config, Proj.Local, Proj.Nome) = False Then
+            Status.Fechar()
+            Return False
+        End If
         Proj.ArqConf = Proj.Nome & ".cfg"
 
         'Salva os Ladders
@@ -38,7 +41,8 @@ Module modSalvar
             For Each i In Proj.Rotinas  'Percorre todas as Rotinas Para encontrar qual é o Ladder, conforme a ordem do projeto
                 If k.Name = i Then  'Se o ladder do momento foi encontrado na lista
                     If SalvaUmLadder(k, Proj.Local) = False Then
-                        Exit For
+                        Status.Fechar()
+                        Return False
 
                     End If
 
@@ -55,7 +59,10 @@ Module modSalvar
 
 
         'Salva para variáveis
-        SalvaVariaveis(Var, Proj.Local, Proj.Nome)
+        If SalvaVariaveis(Var, Proj.Local, Proj.Nome) = False Then
+            Status.Fechar()
+            Return False
+        End If
         Proj.ArqVar = Proj.Nome & ".var"
 
         'Salva o objeto de Projeto
@@ -67,6 +74,7 @@ Module modSalvar
         Return True
 
 Trata:
+        If Status IsNot Nothing Then Status.Fechar()
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Erro")
         Return False
 
@@ -153,6 +161,8 @@ Trata:
                 MsgBox("Nenhuma rotina encontrada no projeto.", MsgBoxStyle.Critical, "Erro")
             End If
 
+        Else
+            Return False
         End If
 
         Return True
@@ -361,6 +371,8 @@ Trata:
                     ldl.AbrirDiagramaSalvo(Lista(1), Lista(2))
                 End If
 
+            Else
+                Return False
             End If
 
         End If
