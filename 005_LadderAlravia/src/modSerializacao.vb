@@ -6,8 +6,11 @@ Public Module modSerializacao
 
         Dim formatter As New BinaryFormatter
         Dim fs As New FileStream(Arquivo, FileMode.Create, FileAccess.Write, FileShare.None)
-        formatter.Serialize(fs, obj)
-        fs.Close()
+        Try
+            formatter.Serialize(fs, obj)
+        Finally
+            fs.Close()
+        End Try
 
     End Function
 
@@ -16,8 +19,11 @@ Public Module modSerializacao
         Dim formatter As New BinaryFormatter
         Dim fs As New FileStream(Arquivo, FileMode.Open, FileAccess.Read, FileShare.None)
         Dim obj As Object
-        obj = formatter.Deserialize(fs)
-        fs.Close()
+        Try
+            obj = formatter.Deserialize(fs)
+        Finally
+            fs.Close()
+        End Try
         Return obj
 
     End Function
