@@ -34,7 +34,7 @@ Public Class clsModuloED2
     End Function
 #End Region
 
-    Public Function Clone() As clsModuloED1
+    Public Function Clone() As clsModuloED2
         Return MemberwiseClone()
     End Function
 
@@ -70,7 +70,7 @@ Public Class clsModuloSD2
     End Function
 #End Region
 
-    Public Function Clone() As clsModuloSD1
+    Public Function Clone() As clsModuloSD2
         Return MemberwiseClone()
     End Function
 
