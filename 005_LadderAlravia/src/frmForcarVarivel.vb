@@ -128,53 +128,56 @@ Public Class frmForcarVarivel
                         End If
                     End If
                 End If
-                valor = Me.dtgSetVar.Item(2, e.RowIndex).Value
-                ' Each type adds a fixed base to EnderecoAbsoluto, so a Word at 5 goes to 4005.
-                ' Bit types send any nonzero value as True. Types with no case write nothing, and
-                ' the grid gets the earlier monitored value.
-                Select Case var.Tipo
-                    Case enuTipos_De_Dados.Saidas_Digitais
-                        Endereco_Absoluto = 0 + var.EnderecoAbsoluto
-                        Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
-                        var.ValorMonitorado = Modmaster.LerSaidaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Entradas_Digitais
-                        Endereco_Absoluto = 1000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
-                        var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Memorias_bits
-                        Endereco_Absoluto = 5000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
-                        var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Memorias_8_bits
-                        Endereco_Absoluto = 0 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Saidas_Analogicas
-                        Endereco_Absoluto = 3000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Entradas_Analogicas
-                        Endereco_Absoluto = 4000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Memorias_32_bits_unsigned
-                        Endereco_Absoluto = 7000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Acumulador_timers
-                        Endereco_Absoluto = 8500 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Memorias_16_bits
-                        Endereco_Absoluto = 9000 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                    Case enuTipos_De_Dados.Memorias_retentivas_16_bits
-                        Endereco_Absoluto = 9500 + var.EnderecoAbsoluto
-                        Modmaster.EscreverWord(Endereco_Absoluto, valor)
-                        var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
-                End Select
-                If PortAberta Then Modmaster.FecharPorta()
+                Try
+                    valor = Me.dtgSetVar.Item(2, e.RowIndex).Value
+                    ' Each type adds a fixed base to EnderecoAbsoluto, so a Word at 5 goes to 4005.
+                    ' Bit types send any nonzero value as True. Types with no case write nothing, and
+                    ' the grid gets the earlier monitored value.
+                    Select Case var.Tipo
+                        Case enuTipos_De_Dados.Saidas_Digitais
+                            Endereco_Absoluto = 0 + var.EnderecoAbsoluto
+                            Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
+                            var.ValorMonitorado = Modmaster.LerSaidaDigital(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Entradas_Digitais
+                            Endereco_Absoluto = 1000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
+                            var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Memorias_bits
+                            Endereco_Absoluto = 5000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverBit(Endereco_Absoluto, CBool(valor))
+                            var.ValorMonitorado = Modmaster.LerEntradaDigital(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Memorias_8_bits
+                            Endereco_Absoluto = 0 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Saidas_Analogicas
+                            Endereco_Absoluto = 3000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Entradas_Analogicas
+                            Endereco_Absoluto = 4000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Memorias_32_bits_unsigned
+                            Endereco_Absoluto = 7000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Acumulador_timers
+                            Endereco_Absoluto = 8500 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Memorias_16_bits
+                            Endereco_Absoluto = 9000 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                        Case enuTipos_De_Dados.Memorias_retentivas_16_bits
+                            Endereco_Absoluto = 9500 + var.EnderecoAbsoluto
+                            Modmaster.EscreverWord(Endereco_Absoluto, valor)
+                            var.ValorMonitorado = Modmaster.LerWord(Endereco_Absoluto)
+                    End Select
+                Finally
+                    If PortAberta Then Modmaster.FecharPorta()
+                End Try
                 ' The grid shows the value read back from the controller, not the one typed.
                 dtgSetVar.Item(2, e.RowIndex).Value = var.ValorMonitorado
             End If
