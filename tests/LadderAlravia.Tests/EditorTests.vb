@@ -123,6 +123,12 @@ Public Class EditorTests
             Assert.Equal("NF M0%M0", Celula(G, 0, 1))
             Assert.False(Caixa.Visible)
             Assert.Equal(1, G.Coluna)
+            ' A constant past the Integer range is refused as out of range.
+            G.Seleciona_Simbolo(1, 3)
+            J.tsbADD.PerformClick()
+            Digitar(G, 1, "MW0")
+            Digitar(G, 2, "99999999999")
+            Assert.StartsWith("Erro: Valor inválido.", Mensagens.Last())
         Finally
             Fechar(J)
         End Try
@@ -162,8 +168,14 @@ Public Class EditorTests
             Assert.Equal(22, G.Linhas)
             Assert.Equal("NOP NA ED1%I0", Celula(G, 0, 1) & " " & Celula(G, 0, 2))
             G.Seleciona_Simbolo(0, 2)
+            G.Seleciona_Simbolo(8, 2)
+            J.ConexãoVerticalParaBaixoToolStripMenuItem.PerformClick()
+            G.Seleciona_Simbolo(0, 2)
             J.tbsInserirColuna.PerformClick()
             Assert.Equal("NOP NA ED1%I0", Celula(G, 0, 2) & " " & Celula(G, 1, 2))
+            ' The link at the right of column 8 has no column to move to: it goes, and does not
+            ' wrap to node 30 of the next row.
+            Assert.DoesNotContain(G.Grupos, Function(N) N.No1 = 29 Or N.No1 = 30)
             J.ConexãoVerticalParaBaixoToolStripMenuItem.PerformClick()
             Assert.True(Liga())
             J.ApagarToolStripMenuItem.PerformClick() ' on the empty cell: its link goes

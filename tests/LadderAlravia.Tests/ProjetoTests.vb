@@ -102,6 +102,27 @@ Public Class ProjetoTests
     End Sub
 
     <Fact>
+    Public Sub A_routine_file_that_cannot_be_written_fails_the_save()
+        Dim Pasta = IO.Path.Combine(IO.Path.GetTempPath(), "projeto" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Pasta, "Teste", "ladMain.lad"))
+        Mensagens.Clear()
+        Dim Janela = AbrirJanelaPrincipal()
+        Try
+            Quando(Function(F) TypeOf F Is frmSalvaProjeto, Sub(F)
+                                                                 Dim S As frmSalvaProjeto = F
+                                                                 S.txtNomeProjeto.Text = "Teste" : S.txtLocal.Text = Pasta : S.btnSalvar.PerformClick()
+                                                             End Sub)
+            Responder("OK")
+            Janela.tsbSalvar.PerformClick()
+            Assert.StartsWith("Erro", Mensagens.Single())
+            Assert.False(IO.File.Exists(IO.Path.Combine(Pasta, "Teste", "Teste.prj")))
+        Finally
+            Fechar(Janela)
+            IO.Directory.Delete(Pasta, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Tree_menu_renames_and_removes_the_routine_clicked()
         Dim Janela = AbrirJanelaPrincipal()
         Try
@@ -115,6 +136,12 @@ Public Class ProjetoTests
             Direito(Janela, Nos(1))
             NomeDaRotina("C d")
             Janela.RenomearToolStripMenuItem.PerformClick()
+            ' A routine renamed before another keeps its place, which gives its CAL index.
+            Direito(Janela, Nos(0))
+            NomeDaRotina("E")
+            Janela.RenomearToolStripMenuItem.PerformClick()
+            Dim Projeto As clsProjeto = Campo(Janela, "Projeto")
+            Assert.Equal({"ladMain", "ladE", "ladCd"}, Projeto.Rotinas.Cast(Of String))
             Direito(Janela, Nos(0))
             Responder("Yes")
             Janela.ExcliuirToolStripMenuItem.PerformClick()
@@ -122,7 +149,6 @@ Public Class ProjetoTests
 
             Assert.Equal({"tabMain", "tabCd"}, Janela.tabPrograma.TabPages.Cast(Of TabPage).Select(Function(T) T.Name))
             Assert.Equal({"Cd"}, Nos.Cast(Of TreeNode).Select(Function(N) N.Text))
-            Dim Projeto As clsProjeto = Campo(Janela, "Projeto")
             Assert.Equal({"ladMain", "ladCd"}, Projeto.Rotinas.Cast(Of String))
         Finally
             Fechar(Janela)
