@@ -1,5 +1,5 @@
 // Stands in for the Chart control of System.Windows.Forms.DataVisualization.Charting, whose Chart
-// throws NotImplementedException under Mono. It has only what 005_LadderAlravia's frmGrafico uses
+// throws NotImplementedException under Mono. It has only what LadderAlravia's frmGrafico uses
 // and draws plainly with GDI+: axes with a value scale, each series' points at equal steps labelled
 // with their X text, the legend, value labels, markers, and a plain depth when 3D is on. Point kinds
 // draw markers only, bar/column kinds draw columns side by side, area kinds fill down to zero, every

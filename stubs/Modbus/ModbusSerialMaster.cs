@@ -1,4 +1,4 @@
-// Stands for the Modbus.Device RTU master library that 003_ClassLibrary1/src/clsModbus.cs calls
+// Stands for the Modbus.Device RTU master library that ClassLibrary1/src/clsModbus.cs calls
 // (no registry here serves it). Only what clsModbus uses: CreateRtu over a SerialPort or a TcpClient,
 // Transport.ReadTimeout/WriteTimeout in ms, and functions 01, 02, 03, 05 and 06.
 // Frames are RTU (address, function, data, CRC-16 low byte first) on the port's or the socket's stream.

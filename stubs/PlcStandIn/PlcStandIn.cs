@@ -1,6 +1,6 @@
 // Stand-in for the PLC device (the CPU the program writes and monitors). It is NOT the PLC: it runs
 // no ladder. It listens on TCP at 127.0.0.1 and answers, on the same port,
-//  - the 8-byte commands of 001_CLP ProtocoloSerial: 64 AA address function d0 d1 CA CC;
+//  - the 8-byte commands of CLP ProtocoloSerial: 64 AA address function d0 d1 CA CC;
 //    a write is acknowledged 64 AA address function 00 01 CA CC, the model read (TipoCPU) answers
 //    64 AA address 32 00 model CA CC; after SendProg every byte is echoed, then the XOR BCC is
 //    checked and answered FA;

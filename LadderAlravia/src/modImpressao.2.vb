@@ -3,7 +3,7 @@ Imports CLP.modEstrutura
 
 ''' <summary>
 ''' Despacho dos desenhos de impressão: as versões para a página do Desenha_simbolo e das ligações
-''' do editor (004_Ladder modDesenho), com as canetas, fontes e medidas deste módulo.
+''' do editor (Ladder modDesenho), com as canetas, fontes e medidas deste módulo.
 ''' </summary>
 Partial Module modImpressao
 
