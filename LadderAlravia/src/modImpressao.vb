@@ -237,9 +237,7 @@ Partial Module modImpressao
             p3.Y = Lin * Celula.Height + 15 + Re.Height / 2 + Margem_S
             p4.X = Margem_E + 10
             p4.Y = p3.Y
-            Using Caneta As New Pen(Color.DarkGray, 1)
-                GR.DrawLine(Caneta, p3, p4)
-            End Using
+            GR.DrawLine(Pens.DarkGray, p3, p4)
         End If
     End Sub
 
