@@ -157,8 +157,9 @@ Public Class ProtocoloSerial
         Try
 
             If SerialPort.IsOpen Then
-                ' Waits until the receive buffer is empty before closing the port.
+                ' Empties the receive buffer before closing the port.
                 Do
+                    SerialPort.ReadExisting()
                 Loop Until SerialPort.BytesToRead <= 0
                 SerialPort.Close()
             End If
@@ -786,6 +787,9 @@ ErrorCom:
             Else
                 If PortaUtilizada = modEnum.enuInterface.Ethernet Then
                     networkStream.Flush()
+                    Do While networkStream.DataAvailable
+                        networkStream.ReadByte()
+                    Loop
                 End If
             End If
             ' A disabled timer here means either a timeout or a mismatch in ByteRxEsc; both are

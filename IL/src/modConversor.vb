@@ -628,7 +628,7 @@ Public Module modConversor
                     Inst1.Intrucao = "LRD"
                     Inst1.Classe = clsInstrucao.enuClasse_do_simbolo.Contato
                     Expressao.Instrucoes.Add(Inst1)
-                    Ligacao_dois_contatos_em_serie = Exp.Instrucoes.Count
+                    Ligacao_dois_contatos_em_serie = Expressao.Instrucoes.Count
                 End If
 
                 Inicio = True

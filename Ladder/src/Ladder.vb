@@ -318,7 +318,7 @@ Public Class Ladder
                 ' Scrolls three rows per step.
                 If PrimeiraLinha < (Me.VerticalScroll.Value / Me.VerticalScroll.Maximum) * Linhas + 1 Then PrimeiraLinha += 3
             Else
-                If PrimeiraLinha > 0 Then PrimeiraLinha -= 3
+                If PrimeiraLinha > 0 Then PrimeiraLinha = Math.Max(PrimeiraLinha - 3, 0)
             End If
         Else
             ' Horizontal position is the scroll fraction times the column count.

@@ -155,4 +155,35 @@ Public Class CLPTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Bytes_after_a_reply_are_not_read_as_the_next_reply()
+        Dim Livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Livre.Start()
+        Dim Janela = Abrir(CType(Livre.LocalEndpoint, Net.IPEndPoint).Port)
+        Dim Terceiro(7) As Byte
+        ' The PLC sends its model reply twice, acknowledges the stop command, then takes the next
+        ' command and answers it wrongly, which ends the write.
+        Dim CLP = Livre.AcceptTcpClientAsync().ContinueWith(Sub(A)
+                                                                Dim Fluxo = A.Result.GetStream()
+                                                                Dim Quadro(7) As Byte
+                                                                Fluxo.Read(Quadro, 0, 8)
+                                                                Quadro(5) = enuTipoCPU.ConnFLEX
+                                                                Fluxo.Write(Quadro.Concat(Quadro).ToArray(), 0, 16)
+                                                                Fluxo.Read(Quadro, 0, 8)
+                                                                Quadro(4) = 0 : Quadro(5) = 1
+                                                                Fluxo.Write(Quadro, 0, 8)
+                                                                Fluxo.Read(Terceiro, 0, 8)
+                                                                Fluxo.Write(New Byte(7) {}, 0, 8)
+                                                                A.Result.Close()
+                                                            End Sub)
+        Try
+            Janela.tsbEnviar.PerformClick()
+            CLP.Wait(5000)
+            Assert.Equal(CByte(enuProtocolo.ApagaFlash), Terceiro(3))
+        Finally
+            Fechar(Janela)
+            Livre.Stop()
+        End Try
+    End Sub
+
 End Class

@@ -264,6 +264,19 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Scrolling_up_from_the_second_row_stops_at_the_first()
+        Dim J = Abrir()
+        Try
+            Dim G As Ladder.Ladder = Campo(J, "Grid")
+            G.PrimeiraLinha = 1
+            GetType(ScrollableControl).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G, {New ScrollEventArgs(ScrollEventType.SmallDecrement, 3, 0, ScrollOrientation.VerticalScroll)})
+            Assert.Equal(0, G.PrimeiraLinha)
+        Finally
+            Fechar(J)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Find_from_the_Editar_menu_selects_each_symbol_that_holds_the_variable_in_turn()
         Dim J = Abrir()
         Try

@@ -95,6 +95,17 @@ Public Class ProjetoTests
             Assert.Equal(5020, CInt(Config.PC.PortaEthernet.Porta))
             Assert.Equal("Teste", Janela.txtNome.Text)
             Assert.DoesNotContain(Mensagens, Function(M) M.StartsWith("Erro"))
+
+            ' A project file that holds an object of a type that no file of the program holds is
+            ' refused before that object is built.
+            Using Arquivo As New IO.FileStream(IO.Path.Combine(Pasta, "Teste", "Teste.prj"), IO.FileMode.Create)
+                Dim Formatador As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Formatador.Serialize(Arquivo, New ArrayList)
+            End Using
+            Responder("No", "OK")
+            ResponderArquivo(IO.Path.Combine(Pasta, "Teste", "Teste.prj"))
+            Janela.tsbAbrir.PerformClick()
+            Assert.Equal("Erro: Tipo não permitido no arquivo: System.Collections.ArrayList", Mensagens.Last())
         Finally
             Fechar(Janela)
             IO.Directory.Delete(Pasta, True)
